@@ -234,6 +234,15 @@ Partial Public Class KUMain
 
         End If
     End Sub
+    ''' <summary>
+    ''' The item's first stored image, or Nothing when it has none.
+    ''' </summary>
+    Private Function ImageFromInventarNr(ByVal inventarnr As String) As Image
+        Dim dt As DataTable = ucDetails.GetDocumentIDByInventarnr(m_datasource, inventarnr)
+        If dt Is Nothing OrElse dt.Rows.Count = 0 Then Return Nothing
+        Return ISH.BLL.Documents.DocumentHelper.GetImageFromDatabaseDocument(m_datasource, CInt(dt.Rows(0)("docid")), "Bitmap")
+    End Function
+
     Private Sub RegisterExternalDelegate()
         Try
             If ISH.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc IsNot Nothing Then

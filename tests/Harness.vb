@@ -1,0 +1,128 @@
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports ISH.BLL
+Imports ISH.PlugInLib
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the tests on one UI thread, loads KUMain as the example host does on a database of its own,
+''' and answers the dialogs that a test opens.
+''' </summary>
+Public Module Harness
+    Public ReadOnly Conn As String = New Npgsql.NpgsqlConnectionStringBuilder(ExampleHost.Program.ConnectionString) With {.Database = "garlaren_test"}.ConnectionString
+
+    Private m_Ui As Control
+    Private m_Container As Form
+
+    ''' <summary>Runs the action on the UI thread and rethrows what it throws.</summary>
+    Public Sub OnUi(ByVal action As Action)
+        If m_Ui Is Nothing Then
+            Dim ready As New Threading.ManualResetEvent(False)
+            Dim t As New Threading.Thread(Sub()
+                                              m_Ui = New Control
+                                              m_Ui.CreateControl()
+                                              Dim tm As New Timer With {.Interval = 100}
+                                              AddHandler tm.Tick, AddressOf AnswerDialogs
+                                              tm.Start()
+                                              ready.Set()
+                                              Application.Run()
+                                          End Sub) With {.IsBackground = True}
+            t.SetApartmentState(Threading.ApartmentState.STA)
+            t.Start()
+            ready.WaitOne()
+        End If
+        Dim err As ExceptionDispatchInfo = Nothing
+        m_Ui.Invoke(Sub()
+                        Try
+                            action()
+                        Catch ex As Exception
+                            err = ExceptionDispatchInfo.Capture(ex)
+                        End Try
+                    End Sub)
+        If err IsNot Nothing Then err.Throw()
+    End Sub
+
+    ''' <summary>A fresh database, the given rights, and KUMain loaded by the stand-in PlugInManager.</summary>
+    Public Function Open(Optional ByVal Policy As LROOESecurityPolicy = Nothing, Optional ByVal SetUp As String = Nothing) As GarlaRen.KUMain
+        If m_Container IsNot Nothing Then m_Container.Close()
+        ExampleHost.Program.CreateDatabase(Conn)
+        If SetUp IsNot Nothing Then Sql(SetUp)
+        LROOESecurityProvider.SetSecPolicy("Kunstgutermanagement", If(Policy, New LROOESecurityPolicy))
+        ExampleHost.Program.OpenProject(Conn)
+        Dim ku As New GarlaRen.KUMain
+        m_Container = New PlugInManager().LoadPlugIn(ku)
+        Return ku
+    End Function
+
+    Public Function Sql(ByVal Statement As String) As Object
+        Using c As New Npgsql.NpgsqlConnection(Conn), cmd As New Npgsql.NpgsqlCommand(Statement, c)
+            c.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    Public Function Field(ByVal Owner As Object, ByVal Name As String) As Object
+        Dim t As Type = Owner.GetType
+        Do
+            Dim f As FieldInfo = t.GetField(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If f IsNot Nothing Then Return f.GetValue(Owner)
+            t = t.BaseType
+        Loop
+    End Function
+
+    ''' <summary>Calls a protected On... method of a control, as a user's mouse would.</summary>
+    Public Sub Raise(ByVal Ctrl As Control, ByVal Method As String, ByVal e As EventArgs)
+        Ctrl.GetType.GetMethod(Method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Ctrl, {e})
+    End Sub
+
+    Public Sub ClickCell(ByVal Grid As DataGridView, ByVal Column As Integer, ByVal Row As Integer)
+        Raise(Grid, "OnCellClick", New DataGridViewCellEventArgs(Column, Row))
+    End Sub
+
+    Public Sub ClickHeader(ByVal Grid As DataGridView, ByVal Column As Integer)
+        Raise(Grid, "OnColumnHeaderMouseClick", New DataGridViewCellMouseEventArgs(Column, -1, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
+    End Sub
+
+    Public Sub Pump(ByVal Milliseconds As Integer)
+        Dim until As Date = Date.Now.AddMilliseconds(Milliseconds)
+        Do While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    Public Function Column(Of T)(ByVal Grid As DataGridView, ByVal Name As String) As List(Of T)
+        Return Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(CType(r.DataBoundItem, DataRowView)(Name), T)).ToList
+    End Function
+
+    Private m_Answer As Func(Of Form, Boolean)
+    Private m_Seen As New List(Of String)
+    Private ReadOnly m_Done As New HashSet(Of Form)
+
+    ''' <summary>
+    ''' Answers each modal dialog on the UI thread: the current Answer may handle it and return
+    ''' True; otherwise it is answered Yes. Records the texts of the dialogs seen.
+    ''' </summary>
+    Private Sub AnswerDialogs(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If f.Modal AndAlso f.Visible AndAlso Not m_Done.Contains(f) Then
+                m_Done.Add(f)
+                m_Seen.Add(f.Text & ": " & String.Join(" ", f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String) AndAlso x.DeclaringType Is f.GetType).Select(Function(x) x.GetValue(f))))
+                If m_Answer Is Nothing OrElse Not m_Answer(f) Then f.DialogResult = DialogResult.Yes
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Runs the action with Answer answering its dialogs; returns the texts of the dialogs seen.</summary>
+    Public Function Answering(ByVal Action As Action, Optional ByVal Answer As Func(Of Form, Boolean) = Nothing) As List(Of String)
+        m_Seen = New List(Of String)
+        m_Answer = Answer
+        Try
+            Action()
+        Finally
+            m_Answer = Nothing
+        End Try
+        Return m_Seen
+    End Function
+End Module
