@@ -614,7 +614,6 @@ Partial Class ucDetails
         Me.cmdSelectStandort.TabIndex = 36
         Me.ToolTip1.SetToolTip(Me.cmdSelectStandort, "Wählen Sie heir den Standort aus.")
         Me.cmdSelectStandort.UseVisualStyleBackColor = True
-        Me.cmdSelectStandort.Visible = False
         '
         'cmdDeleteRoom
         '
@@ -638,7 +637,6 @@ Partial Class ucDetails
         Me.cmdDeleteStandort.TabIndex = 36
         Me.ToolTip1.SetToolTip(Me.cmdDeleteStandort, "Standortzuweisung aufheben.")
         Me.cmdDeleteStandort.UseVisualStyleBackColor = True
-        Me.cmdDeleteStandort.Visible = False
         '
         'cmdRoomSelect
         '

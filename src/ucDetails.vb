@@ -595,7 +595,9 @@ Public Class ucDetails
 #End Region
 
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
-
+        ' Cancel on the hosting form tells the caller that nothing was created.
+        Me.ParentForm.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ParentForm.Close()
     End Sub
 
     Private Sub cmdSelectStandort_Click(sender As Object, e As EventArgs) Handles cmdSelectStandort.Click
@@ -618,7 +620,12 @@ Public Class ucDetails
         End If
     End Sub
 
-    Private Sub cmdRoomSelect_Click(sender As Object, e As EventArgs) Handles cmdRoomSelect.Click, cmdDeleteStandort.Click
+    Private Sub cmdDeleteStandort_Click(sender As Object, e As EventArgs) Handles cmdDeleteStandort.Click
+        ' The placeholder row clears RKV_ID and Objekt_bez through cmbStandort_SelectedValueChanged.
+        cmbStandort.SelectedValue = ""
+    End Sub
+
+    Private Sub cmdRoomSelect_Click(sender As Object, e As EventArgs) Handles cmdRoomSelect.Click
         Dim objFrm As New FSelectRoom(m_ds, cmbStandort.SelectedValue)
         If objFrm.ShowDialog = DialogResult.OK Then
             BeginRowEdit()

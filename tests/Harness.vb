@@ -96,6 +96,19 @@ Public Module Harness
         Return Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(CType(r.DataBoundItem, DataRowView)(Name), T)).ToList
     End Function
 
+    ''' <summary>Selects the grid row of the inventory number as a click would, and returns its data row.</summary>
+    Public Function SelectItem(ByVal Ku As GarlaRen.KUMain, ByVal Inventarnr As String) As DataRow
+        Dim row As DataGridViewRow = Ku.dgInv.Rows.Cast(Of DataGridViewRow).First(Function(r) CType(r.DataBoundItem, DataRowView)("inventarnr").ToString = Inventarnr)
+        Ku.dgInv.CurrentCell = row.Cells(Ku.colInventarnr.Index)
+        Return CType(row.DataBoundItem, DataRowView).Row
+    End Function
+
+    ''' <summary>Opens the details pane through its link, as a user does, and returns it.</summary>
+    Public Function Details(ByVal Ku As GarlaRen.KUMain) As GarlaRen.ucDetails
+        If Ku.panKUInv.Panel2Collapsed Then Raise(Ku.lnkDetails, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Ku.lnkDetails.Links(0)))
+        Return CType(Field(Ku, "m_Details"), GarlaRen.ucDetails)
+    End Function
+
     Private m_Answer As Func(Of Form, Boolean)
     Private m_Seen As New List(Of String)
     Private ReadOnly m_Done As New HashSet(Of Form)
@@ -109,7 +122,12 @@ Public Module Harness
             If f.Modal AndAlso f.Visible AndAlso Not m_Done.Contains(f) Then
                 m_Done.Add(f)
                 m_Seen.Add(f.Text & ": " & String.Join(" ", f.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String) AndAlso x.DeclaringType Is f.GetType).Select(Function(x) x.GetValue(f))))
-                If m_Answer Is Nothing OrElse Not m_Answer(f) Then f.DialogResult = DialogResult.Yes
+                ' Answered from the message loop, not from the tick, so that the timer answers
+                ' the dialogs that the answer opens in turn.
+                Dim answer As Func(Of Form, Boolean) = m_Answer
+                m_Ui.BeginInvoke(Sub()
+                                     If answer Is Nothing OrElse Not answer(f) Then f.DialogResult = DialogResult.Yes
+                                 End Sub)
             End If
         Next
     End Sub

@@ -87,7 +87,7 @@ Namespace ISH.PlugInLib
         ''' <summary>Host side: loads the plug-in into a container form, shows it and hands it the current drawing.</summary>
         Public Function LoadPlugIn(ByVal PlugIn As AbstractPlugInUC) As Form
             Dim info As PlugInInfoAttribute = CType(Attribute.GetCustomAttribute(PlugIn.GetType, GetType(PlugInInfoAttribute)), PlugInInfoAttribute)
-            Dim frm As New Form With {.Text = If(info IsNot Nothing, info.Caption, PlugIn.Name), .Size = New Size(1000, 700)}
+            Dim frm As New Form With {.Text = If(info IsNot Nothing, info.Caption, PlugIn.Name), .Size = New Size(1000, 900)}
             Dim menu As New MenuStrip With {.Visible = False}
             frm.Controls.Add(menu)
             frm.MainMenuStrip = menu

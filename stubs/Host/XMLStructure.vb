@@ -50,15 +50,27 @@ Namespace ISH.XMLStructure
             End Using
         End Function
 
+        ''' <summary>A plain fill; string columns carry their length from the result's schema.</summary>
         Public Function RunQuery(ByVal Sql As String) As DataTable
             Return Run(Sql, Nothing, Function(cmd)
                                          Dim dt As New DataTable
-                                         Using da As New NpgsqlDataAdapter(cmd)
-                                             da.Fill(dt)
+                                         Using r As NpgsqlDataReader = cmd.ExecuteReader()
+                                             Dim schema = r.GetColumnSchema()
+                                             Call New Loader().Load(dt, r)
+                                             For Each c In schema
+                                                 If c.ColumnSize.GetValueOrDefault > 0 AndAlso dt.Columns(c.ColumnName).DataType Is GetType(String) Then dt.Columns(c.ColumnName).MaxLength = c.ColumnSize.Value
+                                             Next
                                          End Using
                                          Return dt
                                      End Function)
         End Function
+
+        Private Class Loader
+            Inherits DataAdapter
+            Public Sub Load(ByVal dt As DataTable, ByVal r As IDataReader)
+                Fill({dt}, r, 0, 0)
+            End Sub
+        End Class
 
         Public Function ExcecuteNonQuery(ByVal Sql As String, Optional ByVal Parameters As DbParameter() = Nothing) As Integer
             Return Run(Sql, Parameters, Function(cmd) cmd.ExecuteNonQuery())
