@@ -652,7 +652,6 @@ Partial Class KUMain
         Me.cmdImport.TabIndex = 21
         Me.cmdImport.Text = "Import land auf zalmetro Struktur"
         Me.cmdImport.UseVisualStyleBackColor = True
-        Me.cmdImport.Visible = False
         '
         'lnkDetails
         '
