@@ -44,14 +44,14 @@ Public Module Harness
     End Sub
 
     ''' <summary>A fresh database, the given rights, and KUMain loaded by the stand-in PlugInManager.</summary>
-    Public Function Open(Optional ByVal Policy As LROOESecurityPolicy = Nothing, Optional ByVal SetUp As String = Nothing) As GarlaRen.KUMain
+    Public Function Open(Optional ByVal Policy As LROOESecurityPolicy = Nothing, Optional ByVal SetUp As String = Nothing, Optional ByVal Manager As PlugInManager = Nothing) As GarlaRen.KUMain
         If m_Container IsNot Nothing Then m_Container.Close()
         ExampleHost.Program.CreateDatabase(Conn)
         If SetUp IsNot Nothing Then Sql(SetUp)
         LROOESecurityProvider.SetSecPolicy("Kunstgutermanagement", If(Policy, New LROOESecurityPolicy))
         ExampleHost.Program.OpenProject(Conn)
         Dim ku As New GarlaRen.KUMain
-        m_Container = New PlugInManager().LoadPlugIn(ku)
+        m_Container = If(Manager, New PlugInManager).LoadPlugIn(ku)
         Return ku
     End Function
 
