@@ -3,4 +3,6 @@
 set -e
 cd "$(dirname "$0")"
 bash stubs/setup.sh
-xvfb-run -a dotnet test tests/GarlaRen.Tests.vbproj --logger "console;verbosity=normal"
+dotnet build tests/GarlaRen.Tests.vbproj
+# A window manager on the virtual display, so that report windows can be minimized.
+xvfb-run -a bash -c 'openbox >/dev/null 2>&1 & sleep 1; dotnet test --no-build tests/GarlaRen.Tests.vbproj --logger "console;verbosity=normal"'

@@ -185,6 +185,7 @@ Partial Public Class KUMain
         End If
     End Sub
     Private Sub ContainerFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+        CloseAllReportWindows()
     End Sub
 
     Private Sub ActiveProjectChanged(ByVal sender As Object, ByVal e As ISH.XMLStructure.ActiveProjectChangedEventArgs)
@@ -233,6 +234,7 @@ Partial Public Class KUMain
             m_Provider.PublishDataSelectedRoom(ISH.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc)
 
         End If
+        UpdateReportWindows()
     End Sub
     ''' <summary>
     ''' The item's first stored image, or Nothing when it has none.
@@ -653,6 +655,7 @@ Partial Public Class KUMain
                 AddHandler r.MinimizeReportWindows, AddressOf MinimizeWindows
                 AddHandler r.RestoreReportWindows, AddressOf RestoreWindows
                 AddHandler r.UpdateReportDataSetEvent, AddressOf Me.UpdateReportDataset
+                AddHandler r.FormClosing, AddressOf ReportFormClosing
 
                 'Einen zweiten Filterparameter anfügen, der diemal aber eine Liste übergeben Adressen
                 r.SQLParameters.Add("@ids", strKunst)

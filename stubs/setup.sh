@@ -1,12 +1,14 @@
 #!/usr/bin/env bash
-# Installs what this machine lacks (Mono, WinForms, libgdiplus, Xvfb, PostgreSQL), starts
-# PostgreSQL and gives its user postgres the password that KU_CONNECTION's default uses.
+# Installs what this machine lacks (Mono, WinForms, libgdiplus, Xvfb, a window manager for the
+# tests' minimized windows, PostgreSQL), starts PostgreSQL and gives its user postgres the
+# password that KU_CONNECTION's default uses.
 set -e
 need=""
 command -v mono >/dev/null || need="$need mono-devel"
 [ -e /usr/lib/mono/4.5/System.Windows.Forms.dll ] || need="$need libmono-system-windows-forms4.0-cil"
 ldconfig -p | grep -q libgdiplus || need="$need libgdiplus"
 command -v xvfb-run >/dev/null || need="$need xvfb xauth"
+command -v openbox >/dev/null || need="$need openbox"
 command -v pg_ctlcluster >/dev/null || need="$need postgresql"
 if [ -n "$need" ]; then
     apt-get update -qq

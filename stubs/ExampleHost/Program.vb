@@ -62,7 +62,7 @@ Public Module Program
         Dim project As New XMLProject
         project.AddDataSource(ds)
         XMLProject.ActiveProject = project
-        PlugInManager.ReportsPath = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(GarlaRen.KUMain).Assembly.Location), "Reports")
+        PlugInManager.ReportsPath = IO.Path.Combine(IO.Path.GetDirectoryName(New Uri(GetType(GarlaRen.KUMain).Assembly.CodeBase).LocalPath), "Reports")
 
         ' An element for each room (GewerkID 49) and each art item (GewerkID 310), on a grid.
         Dim doc As New ISHGDocument With {.Offset = New PointF(20, 20), .Scale = 22}

@@ -56,7 +56,7 @@ Namespace ISH.XMLStructure
                                          Dim dt As New DataTable
                                          Using r As NpgsqlDataReader = cmd.ExecuteReader()
                                              Dim schema = r.GetColumnSchema()
-                                             Call New Loader().Load(dt, r)
+                                             PlainLoader.Load(dt, r)
                                              For Each c In schema
                                                  If c.ColumnSize.GetValueOrDefault > 0 AndAlso dt.Columns(c.ColumnName).DataType Is GetType(String) Then dt.Columns(c.ColumnName).MaxLength = c.ColumnSize.Value
                                              Next
@@ -65,12 +65,6 @@ Namespace ISH.XMLStructure
                                      End Function)
         End Function
 
-        Private Class Loader
-            Inherits DataAdapter
-            Public Sub Load(ByVal dt As DataTable, ByVal r As IDataReader)
-                Fill({dt}, r, 0, 0)
-            End Sub
-        End Class
 
         Public Function ExcecuteNonQuery(ByVal Sql As String, Optional ByVal Parameters As DbParameter() = Nothing) As Integer
             Return Run(Sql, Parameters, Function(cmd) cmd.ExecuteNonQuery())
@@ -89,6 +83,14 @@ Namespace ISH.XMLStructure
             If TypeOf Value Is String OrElse Value Is Nothing OrElse IsDBNull(Value) Then p.NpgsqlDbType = NpgsqlTypes.NpgsqlDbType.Unknown
             Return p
         End Function
+    End Class
+
+    ''' <summary>A plain fill from a reader: no keys, no schema.</summary>
+    Friend Class PlainLoader
+        Inherits DataAdapter
+        Public Shared Sub Load(ByVal dt As DataTable, ByVal r As IDataReader)
+            Call New PlainLoader().Fill({dt}, r, 0, 0)
+        End Sub
     End Class
 
     Public Class ActiveProjectChangedEventArgs
