@@ -278,6 +278,8 @@ Public Class ucDetails
                     End If
                 End If
 
+                ' txtMitarbeiter has no Tag, so it is emptied here rather than with the bound fields.
+                txtMitarbeiter.Text = ""
                 If dr Is Nothing Then
                     m_Row = Nothing
                     Dim c As Control

@@ -19,6 +19,8 @@ Public Class DetailsTests
                  Assert.Equal("Maria Huber", d.txtMitarbeiter.Text)
                  Assert.Equal(1200.5.ToString, d.txtWertAnsch.Text)
                  Assert.Equal("Rahmen &lt;restauriert&gt; &amp; gereinigt", CType(Field(d, "m_Browser"), CefSharpBrowserControls.CefSharpBrowserWinForms).DocumentText)
+                 SelectItem(ku, "12")
+                 Assert.Equal("", d.txtMitarbeiter.Text)
                  ku.dgInv.ClearSelection()
                  Assert.Equal("", d.txtInventarNr.Text)
                  Assert.Equal("", d.txtRaumId.Text)
