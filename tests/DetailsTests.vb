@@ -128,13 +128,7 @@ Public Class DetailsTests
                  d.cmbStandort.SelectedValue = "100001-002"
                  Assert.Equal("100001-002", row("rkv_id"))
                  Assert.Equal("Schloss Garla, Remise", row("Objekt_bez"))
-                 Answering(Sub() d.cmdSelectStandort.PerformClick(),
-                           Function(f)
-                               Dim dlg = CType(f, ISH.BLL.LROOE.FObjektSelect)
-                               dlg.List.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "100001-001").Selected = True
-                               dlg.OK.PerformClick()
-                               Return True
-                           End Function)
+                 Answering(Sub() d.cmdSelectStandort.PerformClick(), Function(f) Pick(f, "100001-001"))
                  Assert.Equal("100001-001", row("rkv_id"))
                  Dim seen = Answering(Sub() d.cmdDeleteStandort.PerformClick())
                  Assert.Empty(seen)
@@ -179,13 +173,7 @@ Public Class DetailsTests
                  Dim ku = Open()
                  Dim d = Details(ku)
                  Dim row = SelectItem(ku, "12")
-                 Answering(Sub() d.cmdSelectMitarbeiter.PerformClick(),
-                           Function(f)
-                               Dim dlg = CType(f, ISH.BLL.Forms.FIPASelect)
-                               dlg.List.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "7654321").Selected = True
-                               dlg.OK.PerformClick()
-                               Return True
-                           End Function)
+                 Answering(Sub() d.cmdSelectMitarbeiter.PerformClick(), Function(f) Pick(f, "7654321"))
                  Assert.Equal("7654321", row("pnr"))
                  Assert.Equal("Josef Berger", d.txtMitarbeiter.Text)
              End Sub)

@@ -4,15 +4,6 @@ Imports ISH.PlugInLib
 ''' <summary>Issue 5: documents and images of an art item.</summary>
 Public Class DocumentTests
 
-    ''' <summary>A PNG file of the given width, so that each image can be told apart.</summary>
-    Private Shared Function ImageFile(ByVal Width As Integer) As String
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath, "ku_test_" & Width & ".png")
-        Using b As New Bitmap(Width, 20)
-            b.Save(path, Imaging.ImageFormat.Png)
-        End Using
-        Return path
-    End Function
-
     ''' <summary>Answers FDoc: adds each file through its add button, then closes it.</summary>
     Private Shared Function AddFiles(ByVal f As Form, ByVal ParamArray Files As String()) As Boolean
         Dim dlg = TryCast(f, FDoc)
@@ -70,8 +61,7 @@ Public Class DocumentTests
     Public Sub Selecting_loads_the_item_images_and_an_item_without_shows_none()
         OnUi(Sub()
                  Dim ku = Open()
-                 Dim ds = ISH.XMLStructure.XMLProject.ActiveProject.GetDataSource(ExampleHost.Program.DataSourceName)
-                 ISH.BLL.FMDocuments.AddDocument(ds, ImageFile(21), 2075, 1, "12")
+                 StoreImage("12", 21)
                  Dim d = Details(ku)
                  SelectItem(ku, "12")
                  WaitFor(Function() d.imgPreview1.Image IsNot Nothing)
@@ -87,9 +77,8 @@ Public Class DocumentTests
     Public Sub Open_images_opens_every_linked_document_and_delete_removes_them_all()
         OnUi(Sub()
                  Dim ku = Open()
-                 Dim ds = ISH.XMLStructure.XMLProject.ActiveProject.GetDataSource(ExampleHost.Program.DataSourceName)
-                 ISH.BLL.FMDocuments.AddDocument(ds, ImageFile(31), 2075, 1, "7")
-                 ISH.BLL.FMDocuments.AddDocument(ds, ImageFile(32), 2075, 1, "7")
+                 StoreImage("7", 31)
+                 StoreImage("7", 32)
                  Dim d = Details(ku)
                  SelectItem(ku, "7")
                  WaitFor(Function() d.imgPreview2.Image IsNot Nothing)

@@ -39,13 +39,7 @@ Public Class DrawingTests
     Public Sub Selected_items_show_their_first_image_framed_beside_them()
         OnUi(Sub()
                  Dim ku = Open()
-                 Dim ds = ISH.XMLStructure.XMLProject.ActiveProject.GetDataSource(ExampleHost.Program.DataSourceName)
-                 Dim path As String = IO.Path.Combine(IO.Path.GetTempPath, "ku_red.png")
-                 Using red As New Bitmap(40, 20), g As Graphics = Graphics.FromImage(red)
-                     g.Clear(Color.Red)
-                     red.Save(path, Imaging.ImageFormat.Png)
-                 End Using
-                 ISH.BLL.FMDocuments.AddDocument(ds, path, 2075, 1, "7")
+                 StoreImage("7", 40, Color.Red)
                  Dim doc = XMLDoc.CurrentXMLDoc.GraphDoc
                  Dim p As PointF = doc.TransformPoint(Element("7"))
                  Dim x As Integer = CInt(Math.Floor(p.X)) + doc.TransformDist2d(0.3)

@@ -109,6 +109,31 @@ Public Module Harness
         Return CType(Field(Ku, "m_Details"), GarlaRen.ucDetails)
     End Function
 
+    ''' <summary>A PNG file Width x 20, filled when Fill is given; the widths tell the images apart.</summary>
+    Public Function ImageFile(ByVal Width As Integer, Optional ByVal Fill As Color? = Nothing) As String
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath, "ku_test_" & Width & ".png")
+        Using b As New Bitmap(Width, 20), g As Graphics = Graphics.FromImage(b)
+            If Fill.HasValue Then g.Clear(Fill.Value)
+            b.Save(path, Imaging.ImageFormat.Png)
+        End Using
+        Return path
+    End Function
+
+    ''' <summary>Stores an image file as a host document linked to the item as its photo; returns the file.</summary>
+    Public Function StoreImage(ByVal Inventarnr As String, ByVal Width As Integer, Optional ByVal Fill As Color? = Nothing) As String
+        Dim file As String = ImageFile(Width, Fill)
+        ISH.BLL.FMDocuments.AddDocument(ISH.XMLStructure.XMLProject.ActiveProject.GetDataSource(ExampleHost.Program.DataSourceName), file, 2075, 1, Inventarnr)
+        Return file
+    End Function
+
+    ''' <summary>Answers a host list dialog: picks the entry with the text and clicks OK.</summary>
+    Public Function Pick(ByVal Dialog As Form, ByVal Text As String) As Boolean
+        Dim dlg = CType(Dialog, ISH.BLL.ListDialog)
+        dlg.List.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = Text).Selected = True
+        dlg.OK.PerformClick()
+        Return True
+    End Function
+
     Private m_Answer As Func(Of Form, Boolean)
     Private m_Seen As New List(Of String)
     Private ReadOnly m_Done As New HashSet(Of Form)

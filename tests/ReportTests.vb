@@ -91,12 +91,7 @@ Public Class ReportTests
     Public Sub Inventory_list_with_photos_points_each_item_at_its_stored_image()
         OnUi(Sub()
                  Dim ku = Open()
-                 Dim ds = ISH.XMLStructure.XMLProject.ActiveProject.GetDataSource(ExampleHost.Program.DataSourceName)
-                 Dim file As String = IO.Path.Combine(IO.Path.GetTempPath, "ku_photo.png")
-                 Using b As New Bitmap(30, 10)
-                     b.Save(file, Imaging.ImageFormat.Png)
-                 End Using
-                 ISH.BLL.FMDocuments.AddDocument(ds, file, 2075, 1, "7")
+                 Dim file = StoreImage("7", 30)
                  Dim r = Run(ku, "Inventarliste mit Photos.sql")
                  Dim rows = CType(r.Grid.DataSource, DataTable).Rows.Cast(Of DataRow).ToDictionary(Function(x) x("inventarnr").ToString)
                  Assert.Equal(2, rows.Count)
