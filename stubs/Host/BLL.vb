@@ -1,6 +1,5 @@
 ' Stand-in for the host library ISH.BLL: rights (a plain stand-in for the sign-in service), common
 ' helpers, host documents, the inventory universe, inserts, the staff dialog and object keys.
-Imports System.Data.Common
 Imports ISH.XMLStructure
 Imports ISH.ISH2DEngine.ISHGraphObjects
 
@@ -112,11 +111,9 @@ Namespace ISH.BLL
         Public Shared Function GetKunstUniverse(ByVal ds As ISHDataSource, ByVal Ids As String) As DataSet
             Dim idList As Integer() = (Ids & "").Split(","c).Where(Function(s) s.Trim <> "").Select(Function(s) CInt(s)).ToArray
             Dim result As New DataSet("Kunst")
-            Using cmd As DbCommand = ds.Connection.CreateCommand, da As New Npgsql.NpgsqlDataAdapter(CType(cmd, Npgsql.NpgsqlCommand))
-                cmd.CommandText = "select * from t_ku_inventar where id = any(@ids) order by id"
-                cmd.Parameters.Add(New Npgsql.NpgsqlParameter("ids", idList))
-                da.Fill(result, "Kunst")
-            End Using
+            Dim dt As DataTable = ds.RunQuery("select * from t_ku_inventar where id = any(@ids) order by id", {ds.GetNewParameter("ids", idList)})
+            dt.TableName = "Kunst"
+            result.Tables.Add(dt)
             Return result
         End Function
     End Class
@@ -169,7 +166,7 @@ Namespace ISH.BLL.Documents
         Public Shared ReadOnly Property OpenedFiles As New List(Of String)
 
         Private Shared Function WriteTemp(ByVal ds As ISHDataSource, ByVal DocId As Integer) As String
-            Dim dt As DataTable = ds.RunQuery("select filename, content from t_doc where docid = " & DocId)
+            Dim dt As DataTable = ds.RunQuery("select filename, content from t_doc where docid = @id", {ds.GetNewParameter("id", DocId)})
             If dt.Rows.Count = 0 Then Return Nothing
             Dim path As String = IO.Path.Combine(IO.Path.GetTempPath, DocId & "_" & dt.Rows(0)("filename").ToString)
             IO.File.WriteAllBytes(path, CType(dt.Rows(0)("content"), Byte()))
@@ -179,7 +176,7 @@ Namespace ISH.BLL.Documents
         ''' <summary>Mode "Bitmap": the stored document as a Bitmap; "Pfad": written to a temp file, its path.</summary>
         Public Shared Function GetImageFromDatabaseDocument(ByVal ds As ISHDataSource, ByVal DocId As Integer, ByVal Mode As String) As Object
             If Mode = "Pfad" Then Return WriteTemp(ds, DocId)
-            Dim content As Object = ds.GetValue("select content from t_doc where docid = " & DocId)
+            Dim content As Object = ds.GetValue("select content from t_doc where docid = @id", {ds.GetNewParameter("id", DocId)})
             If content Is Nothing Then Return Nothing
             Using ms As New IO.MemoryStream(CType(content, Byte())), img As Image = Image.FromStream(ms)
                 Return New Bitmap(img)

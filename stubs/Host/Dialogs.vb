@@ -74,7 +74,7 @@ Namespace ISH.BLL.Forms
         Public Shared Function PNRs2Names(ByVal PNRList As String, ByVal ds As ISHDataSource) As String
             Dim names As New List(Of String)
             For Each pnr As String In PNRList.Split({";"c}, StringSplitOptions.RemoveEmptyEntries)
-                Dim n As Object = ds.GetValue("select name from t_personal where pnr = '" & pnr.Replace("'", "''") & "'")
+                Dim n As Object = ds.GetValue("select name from t_personal where pnr = @pnr", {ds.GetNewParameter("pnr", pnr)})
                 If n IsNot Nothing Then names.Add(n.ToString)
             Next
             Return String.Join("; ", names)
@@ -152,8 +152,8 @@ Namespace ISH.BLL.LROOE
 
         Private Sub Reload()
             List.Items.Clear()
-            Fill(m_ds.RunQuery("select d.docid, d.filename from t_doc_ext e join t_doc d on d.docid = e.docid where e.categoryid = " & m_Category & " and e.wid = " & m_WId &
-                               " and e.rkv_id = '" & m_Key.Replace("'", "''") & "' order by d.docid"), "")
+            Fill(m_ds.RunQuery("select d.docid, d.filename from t_doc_ext e join t_doc d on d.docid = e.docid where e.categoryid = @cat and e.wid = @wid and e.rkv_id = @key order by d.docid",
+                               {m_ds.GetNewParameter("cat", m_Category), m_ds.GetNewParameter("wid", m_WId), m_ds.GetNewParameter("key", m_Key)}), "")
         End Sub
 
         Private Sub AddLink_Click(sender As Object, e As EventArgs)

@@ -133,7 +133,7 @@ Namespace ISH.BLL.Report
         ''' <summary>The captions of the named data set's columns from the host's display-name table.</summary>
         Public Shared Function GetColumnDisplayNames(ByVal ds As ISH.XMLStructure.ISHDataSource, ByVal N As Integer, ByVal Name As String) As Dictionary(Of String, String)
             Dim result As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-            For Each r As DataRow In ds.RunQuery("select columnname, displayname from s_column_displayname where datasetname = '" & Name.Replace("'", "''") & "'").Rows
+            For Each r As DataRow In ds.RunQuery("select columnname, displayname from s_column_displayname where datasetname = @name", {ds.GetNewParameter("name", Name)}).Rows
                 result(r(0).ToString) = r(1).ToString
             Next
             Return result

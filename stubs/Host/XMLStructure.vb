@@ -51,8 +51,8 @@ Namespace ISH.XMLStructure
         End Function
 
         ''' <summary>A plain fill; string columns carry their length from the result's schema.</summary>
-        Public Function RunQuery(ByVal Sql As String) As DataTable
-            Return Run(Sql, Nothing, Function(cmd)
+        Public Function RunQuery(ByVal Sql As String, Optional ByVal Parameters As DbParameter() = Nothing) As DataTable
+            Return Run(Sql, Parameters, Function(cmd)
                                          Dim dt As New DataTable
                                          Using r As NpgsqlDataReader = cmd.ExecuteReader()
                                              Dim schema = r.GetColumnSchema()
@@ -71,8 +71,8 @@ Namespace ISH.XMLStructure
         End Function
 
         ''' <summary>The first column of the first row; Nothing for no row or NULL.</summary>
-        Public Function GetValue(ByVal Sql As String) As Object
-            Dim v As Object = Run(Sql, Nothing, Function(cmd) cmd.ExecuteScalar())
+        Public Function GetValue(ByVal Sql As String, Optional ByVal Parameters As DbParameter() = Nothing) As Object
+            Dim v As Object = Run(Sql, Parameters, Function(cmd) cmd.ExecuteScalar())
             If v Is Nothing OrElse IsDBNull(v) Then Return Nothing
             Return v
         End Function
