@@ -763,7 +763,7 @@ Partial Public Class KUMain
                     If ds IsNot Nothing AndAlso ds.Tables.Count > 0 Then
                         If ds.Tables.Contains("Kunst") Then
 
-                            Dim FullPath As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), e.ReportName & "_" & Date.Now.ToString("yyyyMMddhhmmss") & ".docx")
+                            Dim FullPath As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), e.ReportName & "_" & Date.Now.ToString("yyyyMMddHHmmss") & ".docx")
                             Report.Word.NewWordFromTemplate(m_datasource, e.ReportPath, FullPath, ds.Tables("Kunst"))
 
                             ' The prompt appears only when the file was actually written.
