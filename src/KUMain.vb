@@ -393,6 +393,7 @@ Partial Public Class KUMain
                 For Each d As DataRow In m_Inventar.Rows
                     d("selected") = False
                 Next
+                SelectedKunst.Clear()
 
                 'Handelt sich um eine Temporäre Spalte
                 'Muss beim Speichern unterdrückt werden
@@ -604,9 +605,14 @@ Partial Public Class KUMain
             ElseIf Selected = 2 Then
                 drv("SELECTED") = Not drv("SELECTED")
             End If
+            ' Accepting each changed row keeps the selection flags from counting as edits and
+            ' leaves rows cut by mnuFirstLine or mnuLastLine restorable.
+            drv.Row.AcceptChanges()
         Next
-        ' Accepting the changes here keeps the selection flags from counting as edits.
-        m_Inventar.AcceptChanges()
+        SelectedKunst.Clear()
+        For Each d As DataRow In m_Inventar.Select("SELECTED = True")
+            SelectedKunst.Add(d("ID"))
+        Next
     End Sub
 
 #Region "Einige Overrides, nicht notwendig"
@@ -876,12 +882,12 @@ Partial Public Class KUMain
     Private Sub dgInv_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgInv.CellClick
         If e.ColumnIndex = colSelected.Index AndAlso e.RowIndex >= 0 Then
 
-            ' The toggle writes into the bound SELECTED column. AcceptChanges right after keeps
+            ' The toggle writes into the bound SELECTED column. Accepting the row right after keeps
             ' the tick out of the pending changes.
             dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Not (dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
-            m_Inventar.AcceptChanges()
 
             Dim DRV As DataRowView = CType(dgInv.Rows(e.RowIndex).DataBoundItem, DataRowView)
+            DRV.Row.AcceptChanges()
 
             If dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = True Then
                 ' SelectedKunst is shared by all instances and is cleared in the constructor.
@@ -934,8 +940,8 @@ Partial Public Class KUMain
     Private Sub mnuUncutLines_Click(sender As Object, e As EventArgs) Handles mnuUncutLines.Click
         For Each riga As DataRow In m_Inventar.Rows
             ' Rows hidden by mnuFirstLine or mnuLastLine are in the Deleted state, and
-            ' RejectChanges brings them back. Any earlier AcceptChanges, for example from a cell
-            ' click or SelectRows, removes such rows for good, and they can then no longer be
+            ' RejectChanges brings them back. An earlier AcceptChanges of the whole table, for
+            ' example from a delete, removes such rows for good, and they can then no longer be
             ' restored here.
             If riga.RowState = DataRowState.Deleted Then
                 riga.RejectChanges()

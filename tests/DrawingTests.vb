@@ -92,9 +92,9 @@ Public Class DrawingTests
         OnUi(Sub()
                  Dim ku = Open()
                  Dim d = Details(ku)
-                 ClickCell(ku.dgInv, ku.colSelected.Index, 1)
-                 ClickCell(ku.dgInv, ku.colSelected.Index, 2)
-                 Dim ticked = {Column(Of Integer)(ku.dgInv, "id")(1), Column(Of Integer)(ku.dgInv, "id")(2)}
+                 ClickCell(ku.dgInv, ku.colSelected.Index, 0)
+                 ku.mnuInvert.PerformClick()
+                 Dim ids = Column(Of Integer)(ku.dgInv, "id")
                  Dim row = SelectItem(ku, "25")
                  SelectInDrawing("100001-001-EG-0001", "100001-001-OG-0001")
                  Assert.False(d.cmdSetRoom.Enabled)
@@ -106,9 +106,10 @@ Public Class DrawingTests
                  d.cmdSetRoom.PerformClick()
                  Assert.Equal("100001-001-OG-0001", row("raum_id"))
                  Assert.Equal("O.01", d.txtRaumId.Text)
-                 For Each id In ticked
+                 For Each id In ids.Skip(1)
                      Assert.Equal("100001-001-OG-0001|100001-001", Sql("select raum_id || '|' || rkv_id from t_ku_inventar where id = " & id))
                  Next
+                 Assert.Equal("100001-001-EG-0001", Sql("select raum_id from t_ku_inventar where id = " & ids(0)))
              End Sub)
     End Sub
 

@@ -93,6 +93,8 @@ Public Class InventoryListTests
                  ClickCell(ku.dgInv, ku.colSelected.Index, 0)
                  ku.mnuInvert.PerformClick()
                  Assert.Equal({False, True, True, True}, Column(Of Boolean)(ku.dgInv, "SELECTED"))
+                 ku.cmdRefresh.PerformClick()
+                 Assert.Empty(GarlaRen.KUMain.SelectedKunst)
              End Sub)
     End Sub
 
@@ -104,11 +106,13 @@ Public Class InventoryListTests
                  ku.dgInv.CurrentCell = ku.dgInv.Rows(1).Cells(ku.colInventarnr.Index)
                  ku.mnuFirstLine.PerformClick()
                  Assert.Equal(all.Skip(1), Column(Of String)(ku.dgInv, "inventarnr"))
+                 ClickCell(ku.dgInv, ku.colSelected.Index, 0)
                  ku.mnuUncutLines.PerformClick()
                  Assert.Equal(all, Column(Of String)(ku.dgInv, "inventarnr"))
                  ku.dgInv.CurrentCell = ku.dgInv.Rows(1).Cells(ku.colInventarnr.Index)
                  ku.mnuLastLine.PerformClick()
                  Assert.Equal(all.Take(2), Column(Of String)(ku.dgInv, "inventarnr"))
+                 ku.mnuSelectAll.PerformClick()
                  ku.mnuUncutLines.PerformClick()
                  Assert.Equal(all, Column(Of String)(ku.dgInv, "inventarnr"))
              End Sub)
