@@ -328,7 +328,7 @@ Public Class ucDetails
                     ' the browser.
                     m_Browser.DocumentText = System.Net.WebUtility.HtmlEncode(L_Bemerkung)
 
-                    ' Needs m_Row set first; the worker reads m_Row("inventarnr").
+                    ' Needs m_Row set first; the worker is handed m_Row("inventarnr").
                     OpenDocument()
 
                     ' Must follow the loop, which has just filled txtRaumId from RAUM_BEZ; a set
@@ -809,14 +809,14 @@ Public Class ucDetails
 
             lblNoImFound.Visible = False
 
-            ' A running load is cancelled and waited for, at most 11 polls of 200 ms (about 2.2
-            ' s). DoEvents keeps the UI thread pumping so the completed handler can run meanwhile.
-            ' If the worker is still busy afterwards, RunWorkerAsync throws
+            ' A running load is cancelled and waited for while it is busy, at most 11 polls of 200
+            ' ms (about 2.2 s). DoEvents keeps the UI thread pumping so the completed handler can
+            ' run meanwhile. If the worker is still busy afterwards, RunWorkerAsync throws
             ' InvalidOperationException, which is logged below.
             If m_bg.IsBusy Then
                 m_bg.CancelAsync()
                 Dim i As Integer = 0
-                Do While m_bg.CancellationPending = True
+                Do While m_bg.IsBusy
                     Thread.Sleep(200)
                     Application.DoEvents()
                     i += 1
@@ -826,7 +826,7 @@ Public Class ucDetails
                 Loop
             End If
 
-            m_bg.RunWorkerAsync()
+            m_bg.RunWorkerAsync(m_Row("inventarnr"))
         Catch ex As Exception
             LogHandler.ShowError(GetType(ucDetails), "Fehler beim laden des Bildes vom Dokumentenserver." & ex.Message, ex)
         End Try
@@ -835,11 +835,11 @@ Public Class ucDetails
     Private Sub DocumentOpenAsync(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
         Try
             ImagePreviewNothing()
-            If Not IsDBNull(Me.m_Row("inventarnr")) Then
+            If Not IsDBNull(e.Argument) Then
 
 
                 ' Es werden mehrere Bilder angezeigt, bis zu 5 Stück. In der Anlage können beliebig viele Bilder hinterlegt sein.
-                Dim dokids As DataTable = GetDocumentIDByInventarnr(ds:=m_ds, inventarnr:=m_Row("inventarnr"))
+                Dim dokids As DataTable = GetDocumentIDByInventarnr(ds:=m_ds, inventarnr:=e.Argument)
 
                 Dim count As Integer = 1
                 If Not dokids.Rows.Count <= 0 Then
@@ -875,7 +875,7 @@ Public Class ucDetails
                 End If
             End If
         Catch ex As Exception
-            LogHandler.ShowError(GetType(ucDetails), "Fehler beim Laden des Bildes (" & m_Row("inventarnr") & vbCrLf & ex.Message, ex)
+            LogHandler.ShowError(GetType(ucDetails), "Fehler beim Laden des Bildes (" & e.Argument & vbCrLf & ex.Message, ex)
         Finally
             ' Cancellation is only checked here, after all images were loaded. It only marks the
             ' run as cancelled so the completed handler skips the result.
