@@ -84,15 +84,25 @@ Public Class DetailsTests
         d.txtInventarNr.Text = Inventarnr
         d.txtBezeichnung.Text = Bezeichnung
         d.cmdSave.PerformClick()
-        If Cancel Then d.cmdCancel.PerformClick()
+        If Cancel Then
+            ' Abbrechen is clicked with the focus in the empty mandatory title; if it does not
+            ' close the dialog, the test closes it.
+            d.txtBezeichnung.Select()
+            MouseClick(d.cmdCancel)
+            CancelResult = f.DialogResult
+            f.DialogResult = DialogResult.Cancel
+        End If
         Return True
     End Function
+
+    Private Shared CancelResult As DialogResult
 
     <Fact>
     Public Sub New_item_needs_number_and_title_and_is_inserted_or_cancelled()
         OnUi(Sub()
                  Dim ku = Open()
                  Answering(Sub() ku.mnuNew.PerformClick(), Function(f) NewItemDialog(f, "500", "", True))
+                 Assert.Equal(DialogResult.Cancel, CancelResult)
                  Assert.Equal(4L, Sql("select count(*) from t_ku_inventar"))
                  Assert.Equal(4, ku.dgInv.Rows.Count)
                  Dim seen = Answering(Sub() ku.mnuNew.PerformClick(), Function(f) NewItemDialog(f, "500", "Neuerwerb", False))

@@ -80,6 +80,13 @@ Public Module Harness
         Raise(Grid, "OnCellClick", New DataGridViewCellEventArgs(Column, Row))
     End Sub
 
+    ''' <summary>Clicks the control with the left mouse button through its window messages, as a user does.</summary>
+    Public Sub MouseClick(ByVal Ctrl As Control)
+        For Each msg As Integer In {&H201, &H202}
+            Ctrl.GetType.GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Ctrl, {Message.Create(Ctrl.Handle, msg, New IntPtr(1), New IntPtr(5 << 16 Or 5))})
+        Next
+    End Sub
+
     Public Sub ClickHeader(ByVal Grid As DataGridView, ByVal Column As Integer)
         Raise(Grid, "OnColumnHeaderMouseClick", New DataGridViewCellMouseEventArgs(Column, -1, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
     End Sub
