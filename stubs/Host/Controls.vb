@@ -115,6 +115,15 @@ Namespace ISH.ADGV
         Public Property DefaultDateTimeGrouping As ADGVFilterMenuDateTimeGrouping
         Public Property SortDescription As Dictionary(Of String, String)
 
+        ''' <summary>
+        ''' Raises SelectionChanged only while every grid row stands for an item of the bound list. Mono's grid
+        ''' moves the selection while it still holds the row of an item already deleted from the list, so
+        ''' that a selected row may be bound to no item or to another; .NET's grid removes the row first.
+        ''' </summary>
+        Protected Overrides Sub OnSelectionChanged(ByVal e As EventArgs)
+            If DataSource Is Nothing OrElse Rows.Count = BindingContext(DataSource, DataMember).Count Then MyBase.OnSelectionChanged(e)
+        End Sub
+
         Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
             Return New BoundRowCollection(Me)
         End Function
