@@ -619,6 +619,8 @@ Public Class ucDetails
             BeginRowEdit()
             m_Row("RKV_ID") = Me.cmbStandort.SelectedValue
             m_Row("Objekt_bez") = Me.cmbStandort.Text
+            ' A DropDownList combo need not raise TextChanged, so Save is enabled here as well.
+            If m_SecPol.AllowWrite Then cmdSave.Enabled = True
         End If
     End Sub
 

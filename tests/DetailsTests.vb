@@ -138,6 +138,8 @@ Public Class DetailsTests
                  d.cmbStandort.SelectedValue = "100001-002"
                  Assert.Equal("100001-002", row("rkv_id"))
                  Assert.Equal("Schloss Garla, Remise", row("Objekt_bez"))
+                 Answering(Sub() d.cmdSave.PerformClick())
+                 Assert.Equal("100001-002", Sql("select rkv_id from t_ku_inventar where inventarnr = '25'"))
                  Answering(Sub() d.cmdSelectStandort.PerformClick(), Function(f) Pick(f, "100001-001"))
                  Assert.Equal("100001-001", row("rkv_id"))
                  Dim seen = Answering(Sub() d.cmdDeleteStandort.PerformClick())
