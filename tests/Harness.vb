@@ -71,8 +71,8 @@ Public Module Harness
         Loop
     End Function
 
-    ''' <summary>Calls a protected On... method of a control, as a user's mouse would.</summary>
-    Public Sub Raise(ByVal Ctrl As Control, ByVal Method As String, ByVal e As EventArgs)
+    ''' <summary>Calls a protected method of a control, such as an On... method or WndProc, as a user's mouse would.</summary>
+    Public Sub Raise(ByVal Ctrl As Control, ByVal Method As String, ByVal e As Object)
         Ctrl.GetType.GetMethod(Method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Ctrl, {e})
     End Sub
 
@@ -83,7 +83,7 @@ Public Module Harness
     ''' <summary>Clicks the control with the left mouse button through its window messages, as a user does.</summary>
     Public Sub MouseClick(ByVal Ctrl As Control)
         For Each msg As Integer In {&H201, &H202}
-            Ctrl.GetType.GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Ctrl, {Message.Create(Ctrl.Handle, msg, New IntPtr(1), New IntPtr(5 << 16 Or 5))})
+            Raise(Ctrl, "WndProc", Message.Create(Ctrl.Handle, msg, New IntPtr(1), New IntPtr(5 << 16 Or 5)))
         Next
     End Sub
 
