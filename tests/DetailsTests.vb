@@ -24,6 +24,12 @@ Public Class DetailsTests
                  ku.dgInv.ClearSelection()
                  Assert.Equal("", d.txtInventarNr.Text)
                  Assert.Equal("", d.txtRaumId.Text)
+                 SelectItem(ku, "12")
+                 ku.DataGridFilterBox1.Text = "zzzz"
+                 Pump(600)
+                 Assert.Equal(0, ku.dgInv.Rows.Count)
+                 Assert.Equal("", d.txtInventarNr.Text)
+                 Assert.Equal("", d.txtRaumId.Text)
              End Sub)
     End Sub
 

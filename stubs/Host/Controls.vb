@@ -119,9 +119,18 @@ Namespace ISH.ADGV
         ''' Raises SelectionChanged only while every grid row stands for an item of the bound list. Mono's grid
         ''' moves the selection while it still holds the row of an item already deleted from the list, so
         ''' that a selected row may be bound to no item or to another; .NET's grid removes the row first.
+        ''' A change held back is raised once rows are removed and the counts match again.
         ''' </summary>
         Protected Overrides Sub OnSelectionChanged(ByVal e As EventArgs)
-            If DataSource Is Nothing OrElse Rows.Count = BindingContext(DataSource, DataMember).Count Then MyBase.OnSelectionChanged(e)
+            m_HeldSelectionChange = DataSource IsNot Nothing AndAlso Rows.Count <> BindingContext(DataSource, DataMember).Count
+            If Not m_HeldSelectionChange Then MyBase.OnSelectionChanged(e)
+        End Sub
+
+        Private m_HeldSelectionChange As Boolean
+
+        Protected Overrides Sub OnRowsRemoved(ByVal e As DataGridViewRowsRemovedEventArgs)
+            MyBase.OnRowsRemoved(e)
+            If m_HeldSelectionChange Then OnSelectionChanged(EventArgs.Empty)
         End Sub
 
         Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
