@@ -140,10 +140,8 @@ Namespace ISH.ADGV
         ''' <summary>Removing a bound row deletes its item from the bound list, as .NET's grid does (Mono's grid only drops the row).</summary>
         Private Class BoundRowCollection
             Inherits DataGridViewRowCollection
-            Private ReadOnly m_Grid As DataGridView
             Public Sub New(ByVal Grid As DataGridView)
                 MyBase.New(Grid)
-                m_Grid = Grid
             End Sub
             Public Overrides Sub RemoveAt(ByVal Index As Integer)
                 Dim item As DataRowView = TryCast(Me(Index).DataBoundItem, DataRowView)

@@ -64,10 +64,15 @@ Namespace ISH.ISH2DEngine.ISHDocuments
             RaiseEvent Changed(Me, EventArgs.Empty)
         End Sub
 
+        ''' <summary>Host side: the element's rectangle on the screen.</summary>
+        Private Function ScreenBounds(ByVal Element As ISH.ISH2DEngine.ISHGraphObjects.ISHGBase) As RectangleF
+            Return New RectangleF(CSng(Element.X * Scale + Offset.X), CSng(Element.Y * Scale + Offset.Y), CSng(Element.Width * Scale), CSng(Element.Height * Scale))
+        End Function
+
         ''' <summary>Host side: draws every element, the selected ones marked, then the external delegates in their order.</summary>
         Public Sub Draw(ByVal g As Graphics)
             For Each el As ISH.ISH2DEngine.ISHGraphObjects.ISHGBase In GraphObjects
-                Dim r As New RectangleF(CSng(el.X * Scale + Offset.X), CSng(el.Y * Scale + Offset.Y), CSng(el.Width * Scale), CSng(el.Height * Scale))
+                Dim r As RectangleF = ScreenBounds(el)
                 g.FillRectangle(If(el.GewerkID = 49, Brushes.WhiteSmoke, Brushes.LightSteelBlue), r)
                 g.DrawRectangle(If(SelectedObjects.Contains(el), New Pen(Color.Red, 3), Pens.Black), r.X, r.Y, r.Width, r.Height)
                 g.DrawString(el.Label, SystemFonts.DefaultFont, Brushes.Black, r.X + 2, r.Y + 2)
@@ -81,7 +86,7 @@ Namespace ISH.ISH2DEngine.ISHDocuments
         Public Function HitTest(ByVal p As Point) As ISH.ISH2DEngine.ISHGraphObjects.ISHGBase
             For i As Integer = GraphObjects.Count - 1 To 0 Step -1
                 Dim el As ISH.ISH2DEngine.ISHGraphObjects.ISHGBase = GraphObjects(i)
-                Dim r As New RectangleF(CSng(el.X * Scale + Offset.X), CSng(el.Y * Scale + Offset.Y), CSng(el.Width * Scale), CSng(el.Height * Scale))
+                Dim r As RectangleF = ScreenBounds(el)
                 If r.Contains(p) Then Return el
             Next
             Return Nothing
