@@ -119,18 +119,27 @@ Namespace ISH.ADGV
         ''' Raises SelectionChanged only while every grid row stands for an item of the bound list. Mono's grid
         ''' moves the selection while it still holds the row of an item already deleted from the list, so
         ''' that a selected row may be bound to no item or to another; .NET's grid removes the row first.
-        ''' A change held back is raised once rows are removed and the counts match again.
+        ''' A change held back is raised once rows are removed and the counts match again, and only when the
+        ''' selected item then differs from the one last passed on: .NET's grid raises it only when the selection changes.
         ''' </summary>
         Protected Overrides Sub OnSelectionChanged(ByVal e As EventArgs)
             m_HeldSelectionChange = DataSource IsNot Nothing AndAlso Rows.Count <> BindingContext(DataSource, DataMember).Count
-            If Not m_HeldSelectionChange Then MyBase.OnSelectionChanged(e)
+            If m_HeldSelectionChange Then Return
+            m_PassedItem = SelectedItem()
+            MyBase.OnSelectionChanged(e)
         End Sub
 
         Private m_HeldSelectionChange As Boolean
+        ''' <summary>The item of the selected row when SelectionChanged was last raised; Nothing for no row.</summary>
+        Private m_PassedItem As Object
+
+        Private Function SelectedItem() As Object
+            Return If(SelectedRows.Count = 0, Nothing, SelectedRows(0).DataBoundItem)
+        End Function
 
         Protected Overrides Sub OnRowsRemoved(ByVal e As DataGridViewRowsRemovedEventArgs)
             MyBase.OnRowsRemoved(e)
-            If m_HeldSelectionChange Then OnSelectionChanged(EventArgs.Empty)
+            If m_HeldSelectionChange AndAlso SelectedItem() IsNot m_PassedItem Then OnSelectionChanged(EventArgs.Empty)
         End Sub
 
         Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
