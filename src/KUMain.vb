@@ -227,7 +227,8 @@ Partial Public Class KUMain
         If m_Details IsNot Nothing Then m_Details.SelectedGraphElementsChanged(Elements)
 
 
-        If ISH.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc IsNot Nothing _
+        ' During Load, CheckDataSource calls this before RegisterProvider has made m_Provider.
+        If m_Provider IsNot Nothing AndAlso ISH.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc IsNot Nothing _
             AndAlso ISH.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc IsNot Nothing _
             AndAlso ISH.XMLStructure.XMLDocument.XMLDoc.CurrentXMLDoc.GraphDoc.SelectedObjects.Count > 0 Then
 
@@ -301,6 +302,8 @@ Partial Public Class KUMain
                 e.Graphics.DrawImage(img, position.X, position.Y, desired_width, desired_height)
 
                 e.Graphics.Transform = backupchanged
+                backup.Dispose()
+                backupchanged.Dispose()
             Next
 
         End If
@@ -402,7 +405,10 @@ Partial Public Class KUMain
             End If
 
             For Each c As DataGridViewColumn In dgInv.Columns
+                ' Each column gets its entry once; a reload keeps the entries and their ticks.
+                If cmnuFilter.Items.ContainsKey(c.Name) Then Continue For
                 Dim mnu As ToolStripMenuItem = cmnuFilter.Items.Add(c.HeaderText)
+                mnu.Name = c.Name
                 mnu.CheckOnClick = True
                 mnu.Checked = True
             Next
@@ -565,6 +571,7 @@ Partial Public Class KUMain
         If frm.ShowDialog(Me) <> DialogResult.OK Then
             m_Inventar.Rows.Remove(subkuDetails.NewRow)
         End If
+        frm.Dispose()
 
         LoadData()
     End Sub
@@ -606,8 +613,9 @@ Partial Public Class KUMain
                 drv("SELECTED") = Not drv("SELECTED")
             End If
             ' Accepting each changed row keeps the selection flags from counting as edits and
-            ' leaves rows cut by mnuFirstLine or mnuLastLine restorable.
-            drv.Row.AcceptChanges()
+            ' leaves rows cut by mnuFirstLine or mnuLastLine restorable. A row with an edit still
+            ' pending in ucDetails is left as it is, so that the edit is not taken as saved.
+            If Not drv.Row.HasVersion(DataRowVersion.Proposed) Then drv.Row.AcceptChanges()
         Next
         SelectedKunst.Clear()
         For Each d As DataRow In m_Inventar.Select("SELECTED = True")
@@ -636,7 +644,10 @@ Partial Public Class KUMain
 
     Public Overrides Sub XMLDocChanged(ByVal CurrXMLDoc As ISH.XMLStructure.XMLDocument.XMLDoc)
         ' Both caches are cleared together so that ExternalDraw never looks up an element without
-        ' a cached image.
+        ' a cached image. The images hold GDI resources and are disposed first.
+        For Each img As Image In m_ImageCache.Values
+            img.Dispose()
+        Next
         m_SelectCache.Clear()
         m_ImageCache.Clear()
         RegisterExternalDelegate()
@@ -674,6 +685,7 @@ Partial Public Class KUMain
             End If
 
         Catch ex As Exception
+            ISH.LogHandler.ShowError(GetType(KUMain), "Fehler beim Öffnen der Berichte " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 
@@ -883,11 +895,11 @@ Partial Public Class KUMain
         If e.ColumnIndex = colSelected.Index AndAlso e.RowIndex >= 0 Then
 
             ' The toggle writes into the bound SELECTED column. Accepting the row right after keeps
-            ' the tick out of the pending changes.
+            ' the tick out of the pending changes, unless an edit in ucDetails is still pending.
             dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Not (dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
 
             Dim DRV As DataRowView = CType(dgInv.Rows(e.RowIndex).DataBoundItem, DataRowView)
-            DRV.Row.AcceptChanges()
+            If Not DRV.Row.HasVersion(DataRowVersion.Proposed) Then DRV.Row.AcceptChanges()
 
             If dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = True Then
                 ' SelectedKunst is shared by all instances and is cleared in the constructor.
@@ -975,7 +987,7 @@ Partial Public Class KUMain
                 ' aktiv is expected as eight characters in yyyyMMdd form and is rewritten as
                 ' dd.MM.yyyy, so "20190315" becomes "15.03.2019". Other lengths leave the date
                 ' out.
-                If (riga("aktiv") <> String.Empty) AndAlso riga("aktiv").ToString.Length = 8 Then
+                If (riga("aktiv").ToString <> String.Empty) AndAlso riga("aktiv").ToString.Length = 8 Then
                     Dim datum As String = riga("aktiv").ToString.Substring(6, 2) & "." & riga("aktiv").ToString.Substring(4, 2) & "." & riga("aktiv").ToString.Substring(0, 4)
 
                     iup.AddDataParameter("datumaktivierung", datum)
@@ -998,8 +1010,9 @@ Partial Public Class KUMain
                 iup.AddDataParameter("kostenstelle", riga("kostl").ToString)
                 iup.AddDataParameter("saport", riga("stort").ToString)
                 iup.AddDataParameter("raumnr", riga("raumn").ToString)
-                ' Math.Round rounds midpoints to even by default, so 0.125 becomes 0.12.
-                iup.AddDataParameter("wert_ansch", Math.Round(riga("kansw01"), 2))
+                ' Math.Round rounds midpoints to even by default, so 0.125 becomes 0.12. A row
+                ' without a value leaves wert_ansch empty.
+                If Not IsDBNull(riga("kansw01")) Then iup.AddDataParameter("wert_ansch", Math.Round(riga("kansw01"), 2))
                 iup.AddDataParameter("rkv_id", riga("rkvid").ToString)
                 iup.AddDataParameter("bemerkung", riga("bemerkungen").ToString)
 

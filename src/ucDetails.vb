@@ -123,8 +123,8 @@ Public Class ucDetails
     End Sub
 
     Private Sub FillCombos()
-        ' All fills share one Try, so a failing query also skips the combos filled after it, and
-        ' no error is shown.
+        ' All fills share one Try, so a failing query also skips the combos filled after it; the
+        ' error is shown.
         Try
 
             Dim sql As String = String.Empty
@@ -170,14 +170,14 @@ Public Class ucDetails
             objdtb = m_ds.RunQuery("SELECT t_kosten.*, ID + ' - ' + name AS KOSTNAME from t_kosten order by [name]")
             dr = objdtb.NewRow
             dr("ID") = ""
-            dr("name") = "keine Kostenstelle zugewiesen!"
+            dr("KOSTNAME") = "keine Kostenstelle zugewiesen!"
             objdtb.Rows.InsertAt(dr, 0)
             cmbKost.DisplayMember = "KOSTNAME"
             cmbKost.ValueMember = "id"
             cmbKost.DataSource = objdtb
 
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(ucDetails), "Fehler beim Befüllen der Auswahllisten " & vbCrLf & ex.Message, ex)
         End Try
     End Sub
 
@@ -271,7 +271,9 @@ Public Class ucDetails
             Try
 
                 m_EnableEvents = False
-                If Not m_Row Is Nothing AndAlso m_Row.RowState <> DataRowState.Unchanged Then
+                ' An edit begun by BeginRowEdit leaves the row Unchanged until EndEdit, so a pending
+                ' edit also asks when another record is selected.
+                If Not m_Row Is Nothing AndAlso (m_Row.RowState <> DataRowState.Unchanged OrElse (dr IsNot Nothing AndAlso m_Row.HasVersion(DataRowVersion.Proposed))) Then
                     If MsgBox("Sie haben Daten verändert die noch nicht gespeichert wurden! Wollen Sie die Daten jetzt speichern?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Speichern...") = MsgBoxResult.Yes Then
                         cmdSave_Click(Me, Nothing)
                         SelectRow(dr)
@@ -578,10 +580,13 @@ Public Class ucDetails
                     lstParam.Add(m_ds.GetNewParameter("where_id", m_Row("Id")))
                     m_ds.ExcecuteNonQuery(sql, lstParam.ToArray)
                     MsgBox("Daten wurden erfolgreich gespeichert!", MsgBoxStyle.Information, "Speichern...")
+                    ' Events go back to their state before the commit, so a save asked for by
+                    ' SelectRow leaves them off while SelectRow loads the next record.
+                    Dim EnableEvents As Boolean = m_EnableEvents
                     m_EnableEvents = False
                     m_Row.EndEdit()
                     m_Row.AcceptChanges()
-                    m_EnableEvents = True
+                    m_EnableEvents = EnableEvents
                     ' Only Art and Kategorie are reloaded so newly entered values appear; Sujet
                     ' and Zustand keep their old lists.
                     FillArt()
@@ -836,7 +841,8 @@ Public Class ucDetails
 
     Private Sub DocumentOpenAsync(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
         Try
-            ImagePreviewNothing()
+            ' The preview boxes belong to the UI thread, so they are cleared and set there.
+            Me.Invoke(New MethodInvoker(AddressOf ImagePreviewNothing))
             If Not IsDBNull(e.Argument) Then
 
 
@@ -859,18 +865,20 @@ Public Class ucDetails
                             ' Only five preview boxes exist. count Mod 5 maps images 1 to 5 onto
                             ' boxes 1 to 5, and a sixth image wraps back to box 1. With seven
                             ' linked images, boxes 1 and 2 end up showing images 6 and 7.
-                            Select Case count Mod 5
-                                Case 1
-                                    imgPreview1.Image = x
-                                Case 2
-                                    imgPreview2.Image = x
-                                Case 3
-                                    imgPreview3.Image = x
-                                Case 4
-                                    imgPreview4.Image = x
-                                Case 0
-                                    imgPreview5.Image = x
-                            End Select
+                            Me.Invoke(Sub()
+                                          Select Case count Mod 5
+                                              Case 1
+                                                  imgPreview1.Image = x
+                                              Case 2
+                                                  imgPreview2.Image = x
+                                              Case 3
+                                                  imgPreview3.Image = x
+                                              Case 4
+                                                  imgPreview4.Image = x
+                                              Case 0
+                                                  imgPreview5.Image = x
+                                          End Select
+                                      End Sub)
                             count += 1
                         End If
                     Next
@@ -962,12 +970,13 @@ Public Class ucDetails
     Public Shared Function GetDocumentIDByInventarnr(ds As ISH.XMLStructure.ISHDataSource, inventarnr As String) As DataTable
         Try
             ' Sorted by docid so the previews keep the same order each time. On a failure the
-            ' error is logged and the function returns Nothing.
+            ' error is logged and the function returns an empty table.
             Dim sqlDocId As String = String.Concat("select docid from t_doc_ext where categoryid=", 2075, " and wid=", 1, " and rkv_id='", Replace(inventarnr, "'", "''"), "' order by docid")
             Dim dt As DataTable = ds.RunQuery(sqlDocId)
             Return dt
         Catch ex As Exception
             LogHandler.ShowError(GetType(ucDetails), "Fehler beim Auslesen der DocID " & vbCrLf & ex.Message, ex)
+            Return New DataTable
         End Try
 
     End Function

@@ -73,7 +73,8 @@ Public Class DetailsTests
     <Fact>
     Public Sub Moving_to_another_row_with_unsaved_changes_asks_and_saves()
         OnUi(Sub()
-                 Dim ku = Open()
+                 ' Item 7's room is missing, so the looked-up room text differs from the listed one.
+                 Dim ku = Open(SetUp:="update t_ku_inventar set raum_id = '100001-009-EG-0001' where inventarnr = '7'")
                  Dim d = Details(ku)
                  SelectItem(ku, "7")
                  d.txtKuenstler.Text = "A. Maler"
@@ -81,6 +82,30 @@ Public Class DetailsTests
                  Assert.Contains(seen, Function(t) t.Contains("noch nicht gespeichert"))
                  Assert.Equal("A. Maler", Sql("select kuenstler from t_ku_inventar where inventarnr = '7'"))
                  Assert.Equal("12", d.txtInventarNr.Text)
+
+                 ' An edit still pending when the filter moves to another record asks as well.
+                 d.txtKuenstler.Text = "B. Bildhauer"
+                 seen = Answering(Sub()
+                                      ku.DataGridFilterBox1.Text = "Abendstimmung"
+                                      Pump(600)
+                                  End Sub)
+                 Assert.Contains(seen, Function(t) t.Contains("noch nicht gespeichert"))
+                 Assert.Equal("B. Bildhauer", Sql("select kuenstler from t_ku_inventar where inventarnr = '12'"))
+                 Assert.Equal("7", d.txtInventarNr.Text)
+                 ' Item 7 is loaded once, after the save, and is left unchanged.
+                 Assert.False(CType(Field(d, "m_Row"), DataRow).HasVersion(DataRowVersion.Proposed))
+
+                 ' Ticking the edited item, or every item, keeps the edit for the question.
+                 d.txtKuenstler.Text = "C. Maler"
+                 ClickCell(ku.dgInv, ku.colSelected.Index, 0)
+                 ku.mnuSelectAll.PerformClick()
+                 seen = Answering(Sub()
+                                      ku.DataGridFilterBox1.Text = ""
+                                      Pump(600)
+                                      SelectItem(ku, "12")
+                                  End Sub)
+                 Assert.Contains(seen, Function(t) t.Contains("noch nicht gespeichert"))
+                 Assert.Equal("C. Maler", Sql("select kuenstler from t_ku_inventar where inventarnr = '7'"))
              End Sub)
     End Sub
 

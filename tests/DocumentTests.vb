@@ -63,13 +63,20 @@ Public Class DocumentTests
                  Dim ku = Open()
                  StoreImage("12", 21)
                  Dim d = Details(ku)
-                 SelectItem(ku, "12")
-                 WaitFor(Function() d.imgPreview1.Image IsNot Nothing)
-                 Assert.Equal({21, 0, 0, 0, 0}, Previews(d))
-                 SelectItem(ku, "7")
-                 WaitFor(Function() d.imgPreview1.Image Is Nothing)
-                 Pump(300)
-                 Assert.Equal({0, 0, 0, 0, 0}, Previews(d))
+                 ' The shown previews are set on the UI thread, not on the worker's.
+                 d.TabControl1.SelectedTab = d.tpImage
+                 Control.CheckForIllegalCrossThreadCalls = True
+                 Try
+                     SelectItem(ku, "12")
+                     WaitFor(Function() d.imgPreview1.Image IsNot Nothing)
+                     Assert.Equal({21, 0, 0, 0, 0}, Previews(d))
+                     SelectItem(ku, "7")
+                     WaitFor(Function() d.imgPreview1.Image Is Nothing)
+                     Pump(300)
+                     Assert.Equal({0, 0, 0, 0, 0}, Previews(d))
+                 Finally
+                     Control.CheckForIllegalCrossThreadCalls = False
+                 End Try
              End Sub)
     End Sub
 

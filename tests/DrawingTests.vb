@@ -83,6 +83,22 @@ Public Class DrawingTests
                  collector.Calls.Clear()
                  SelectInDrawing("100001-001-EG-0002")
                  Assert.Equal({"100001-001-EG-0002 Nothing", "100001-001-EG-0002 KUBezeichnung1=Der Wanderer KUKuenstler1=Bruno Bildhauer KUArt1=Skulptur"}, collector.Calls)
+
+                 ' Loaded while a room is selected, it still registers its provider and publishes.
+                 collector.Calls.Clear()
+                 Dim again As New GarlaRen.KUMain
+                 manager.LoadPlugIn(again)
+                 Assert.Same(manager.ElementsDataProviders("KUImageData"), CType(Field(again, "m_Provider"), GarlaRen.Kunstguertermanagement.KUProvider))
+                 Assert.Equal(expected, collector.Calls)
+                 again.ContainerForm.Close()
+
+                 ' A failing query is reported, both for all rooms and for the selected ones.
+                 Sql("alter table t_ku_inventar rename to t_ku_alt")
+                 Dim seen = Answering(Sub()
+                                          manager.ElementsDataProviders("KUImageData").PublishAll(XMLDoc.CurrentXMLDoc)
+                                          SelectInDrawing("100001-001-EG-0001")
+                                      End Sub)
+                 Assert.Equal(2, seen.Where(Function(t) t.Contains("Fehler beim Lesen des Kunstinventars")).Count)
                  collector.ContainerForm.Close()
              End Sub)
     End Sub

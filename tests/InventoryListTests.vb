@@ -68,7 +68,10 @@ Public Class InventoryListTests
         OnUi(Sub()
                  Dim ku = Open()
                  Sql("insert into t_ku_inventar (inventarnr, bezeichnung) values ('99', 'Neu')")
+                 Dim entries As Integer = ku.cmnuFilter.Items.Count
                  ku.cmdRefresh.PerformClick()
+                 ' The filter menu keeps one entry a column.
+                 Assert.Equal(entries, ku.cmnuFilter.Items.Count)
                  Assert.Contains("99", Column(Of String)(ku.dgInv, "inventarnr"))
                  Assert.Equal("Anzahl: 5", ku.lblFilter.Text)
              End Sub)

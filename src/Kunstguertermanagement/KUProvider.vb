@@ -95,7 +95,7 @@ Public Class KUProvider
 
 
         Catch ex As Exception
-
+            ISH.LogHandler.ShowError(GetType(KUProvider), "Fehler beim Lesen des Kunstinventars " & vbCrLf & ex.Message, ex)
         End Try
 
 
@@ -135,7 +135,7 @@ Public Class KUProvider
 
 
         Catch ex As Exception
-
+            ISH.LogHandler.ShowError(GetType(KUProvider), "Fehler beim Lesen des Kunstinventars " & vbCrLf & ex.Message, ex)
         End Try
 
     End Function
@@ -179,8 +179,9 @@ Public Class KUProvider
                 End If
 
             Next
-            ' The last room has no following change to flush it, so it is sent after the loop.
-            m_PManager.PublishInformation("GarlaRen.LROOEDataCollector", "KU", lastRaum, HistData)
+            ' The last room has no following change to flush it, so it is sent after the loop;
+            ' without any room there is nothing to send.
+            If lastRaum <> "" Then m_PManager.PublishInformation("GarlaRen.LROOEDataCollector", "KU", lastRaum, HistData)
 
 
         Catch ex As Exception
