@@ -276,7 +276,6 @@ Public Class ucDetails
                 If Not m_Row Is Nothing AndAlso (m_Row.RowState <> DataRowState.Unchanged OrElse (dr IsNot Nothing AndAlso m_Row.HasVersion(DataRowVersion.Proposed))) Then
                     If MsgBox("Sie haben Daten verändert die noch nicht gespeichert wurden! Wollen Sie die Daten jetzt speichern?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Speichern...") = MsgBoxResult.Yes Then
                         cmdSave_Click(Me, Nothing)
-                        SelectRow(dr)
                     End If
                 End If
 
