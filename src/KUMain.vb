@@ -32,7 +32,7 @@ Partial Public Class KUMain
     Private m_Provider As GarlaRen.Kunstguertermanagement.KUProvider
     Private m_ImageCache As New Dictionary(Of String, Image)
     Private m_SelectCache As New List(Of ISHGBase)
-    Private m_sort As String = "" 'Solces Richtung für die JS laufzeitverbesserung
+    Private m_sort As String = "" 'Sortierrichtung der Inventarnummer
     Private m_PlugInManager As ISH.PlugInLib.PlugInManager
     Private m_ReportWindows As New Dictionary(Of Guid, LROOE.FReports)
 
@@ -51,7 +51,7 @@ Partial Public Class KUMain
 
     End Sub
 
-    Public Sub LIGMan_OnLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Public Sub KUMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         InitializeControlState()
 
@@ -309,7 +309,7 @@ Partial Public Class KUMain
         End If
     End Sub
 
-    Private Sub LIGMan_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
+    Private Sub KUMain_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
         ' Centres the no-data panel horizontally in panMain and vertically within the tab page
         ' height.
         panNoDataSource.Location = New Point(CInt(panMain.Width / 2 - panNoDataSource.Width / 2), CInt(tpLiegList.Height / 2 - panNoDataSource.Height / 2))
@@ -474,7 +474,7 @@ Partial Public Class KUMain
 
     End Sub
 
-    Private Sub dgLIG_RowHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgInv.RowHeaderMouseClick
+    Private Sub dgInv_RowHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgInv.RowHeaderMouseClick
 
     End Sub
 
@@ -511,7 +511,7 @@ Partial Public Class KUMain
 
     Private Sub cmnuDelAll_Click(sender As Object, e As EventArgs) Handles cmnuDelAll.Click
         Try
-            Dim HelpArray As New ArrayList
+            Dim deletedRows As New ArrayList
             If dgInv.SelectedRows.Count > 0 Then
                 If MsgBox("Wollen Sie diesen Kunstgegenstand wirklich löschen?", MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, "Löschen...") = MsgBoxResult.Yes Then
 
@@ -522,18 +522,18 @@ Partial Public Class KUMain
                         ' in-memory rows are collected and removed after the loop, because the
                         ' grid rows cannot change while they are being enumerated.
                         If row.Cells(colSelected.Name).Value = True Then
-                            Dim testStr As String = "DELETE FROM T_KU_INVENTAR WHERE ID=" & CType(row.DataBoundItem, DataRowView)("ID")
-                            m_datasource.ExcecuteNonQuery(testStr)
+                            Dim sql As String = "DELETE FROM T_KU_INVENTAR WHERE ID=" & CType(row.DataBoundItem, DataRowView)("ID")
+                            m_datasource.ExcecuteNonQuery(sql)
                             m_Details.SelectRow(Nothing)
 
                             Dim d As DataRow = CType(row.DataBoundItem, DataRowView).Row
-                            HelpArray.Add(d)
+                            deletedRows.Add(d)
                         End If
                     Next
 
 
-                    For Each riga As DataRow In HelpArray
-                        m_Inventar.Rows.Remove(riga)
+                    For Each d As DataRow In deletedRows
+                        m_Inventar.Rows.Remove(d)
                     Next
                     m_Inventar.AcceptChanges()
 
@@ -551,7 +551,7 @@ Partial Public Class KUMain
 
 #End Region
 
-#Region "Menu och volare un KU Inventar sottomenu... # KuM_Main.vb"
+#Region "Neuer Kunstgegenstand"
     Private Sub mnuNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNew.Click
         Dim frm As New System.Windows.Forms.Form
         ' The new row is created from the table's schema and added before the dialog so that
@@ -830,8 +830,8 @@ Partial Public Class KUMain
                 e.UpdatedData = e.Data
 
                 For Each r As DataRow In e.UpdatedData.Rows
-                    Dim dtTest As DataTable = ucDetails.GetDocumentIDByInventarnr(m_datasource, r("inventarnr"))
-                    For Each tr As DataRow In dtTest.Rows
+                    Dim dtDocs As DataTable = ucDetails.GetDocumentIDByInventarnr(m_datasource, r("inventarnr"))
+                    For Each tr As DataRow In dtDocs.Rows
                         Dim docid As Integer = CInt(tr("docid"))
                         ' When an item has several documents the last one processed sets pfadfoto.
                         ' Its path is prefixed as a file URL.
@@ -863,15 +863,15 @@ Partial Public Class KUMain
                     QRImage.Dispose()
                     Dim m As New IO.MemoryStream
                     imgNew.Save(m, Drawing.Imaging.ImageFormat.Bmp)
-                    ' Dim byta(n) declares n + 1 elements, so Read fills m.Length bytes and the
+                    ' Dim bytes(n) declares n + 1 elements, so Read fills m.Length bytes and the
                     ' last byte stays zero.
-                    Dim byta(CInt(m.Length)) As Byte
+                    Dim bytes(CInt(m.Length)) As Byte
                     ' The stream is rewound after Save; otherwise Read would start at the end and
                     ' return nothing.
                     m.Position = 0
-                    m.Read(byta, 0, byta.Length)
+                    m.Read(bytes, 0, bytes.Length)
                     m.Dispose()
-                    r("QRcode") = byta
+                    r("QRcode") = bytes
                     imgNew.Dispose()
 
                 Next
@@ -918,7 +918,7 @@ Partial Public Class KUMain
 
     End Sub
 
-#Region "reiter menu dgInv mnuFirstLine_Click ... handles"
+#Region "Zeilen ausschneiden"
     Private Sub mnuFirstLine_Click(sender As Object, e As EventArgs) Handles mnuFirstLine.Click
 
         If dgInv.SelectedRows.Count > 0 Then
@@ -950,13 +950,13 @@ Partial Public Class KUMain
     End Sub
 
     Private Sub mnuUncutLines_Click(sender As Object, e As EventArgs) Handles mnuUncutLines.Click
-        For Each riga As DataRow In m_Inventar.Rows
+        For Each r As DataRow In m_Inventar.Rows
             ' Rows hidden by mnuFirstLine or mnuLastLine are in the Deleted state, and
             ' RejectChanges brings them back. An earlier AcceptChanges of the whole table, for
             ' example from a delete, removes such rows for good, and they can then no longer be
             ' restored here.
-            If riga.RowState = DataRowState.Deleted Then
-                riga.RejectChanges()
+            If r.RowState = DataRowState.Deleted Then
+                r.RejectChanges()
             End If
         Next
         m_Inventar.AcceptChanges()
@@ -974,50 +974,50 @@ Partial Public Class KUMain
             Dim dt As DataTable = m_datasource.RunQuery(sql)
 
 
-            For Each riga As DataRow In dt.Rows
+            For Each row As DataRow In dt.Rows
 
 
                 ' Each source row is inserted on its own. An exception stops the loop at that row
                 ' and shows the failure message.
                 Dim iup As New InsertUpateManager(m_datasource, "T_KU_INVENTAR")
 
-                iup.AddDataParameter("anlage", riga("anlkl").ToString)
+                iup.AddDataParameter("anlage", row("anlkl").ToString)
 
 
                 ' aktiv is expected as eight characters in yyyyMMdd form and is rewritten as
                 ' dd.MM.yyyy, so "20190315" becomes "15.03.2019". Other lengths leave the date
                 ' out.
-                If (riga("aktiv").ToString <> String.Empty) AndAlso riga("aktiv").ToString.Length = 8 Then
-                    Dim datum As String = riga("aktiv").ToString.Substring(6, 2) & "." & riga("aktiv").ToString.Substring(4, 2) & "." & riga("aktiv").ToString.Substring(0, 4)
+                If (row("aktiv").ToString <> String.Empty) AndAlso row("aktiv").ToString.Length = 8 Then
+                    Dim datum As String = row("aktiv").ToString.Substring(6, 2) & "." & row("aktiv").ToString.Substring(4, 2) & "." & row("aktiv").ToString.Substring(0, 4)
 
                     iup.AddDataParameter("datumaktivierung", datum)
 
                 End If
                 ' The ord42 code is translated through T_UM_KUNST_ORD42, and an unknown code is
                 ' stored unchanged.
-                Dim Sel2 As String = "select * from T_UM_KUNST_ORD42 where ord42='" & riga("ord42").ToString.Replace("'", "''") & "'"
-                Dim dt2 As DataTable = m_datasource.RunQuery(Sel2)
+                Dim sqlOrd42 As String = "select * from T_UM_KUNST_ORD42 where ord42='" & row("ord42").ToString.Replace("'", "''") & "'"
+                Dim dt2 As DataTable = m_datasource.RunQuery(sqlOrd42)
                 If dt2.Rows.Count > 0 Then
                     iup.AddDataParameter("art", dt2.Rows(0)("ord42_bezeichnung").ToString)
                 Else
-                    iup.AddDataParameter("art", riga("ord42").ToString)
+                    iup.AddDataParameter("art", row("ord42").ToString)
                 End If
 
-                iup.AddDataParameter("Lieferant", riga("Liefe").ToString)
-                iup.AddDataParameter("abmessung", riga("typbz").ToString)
-                iup.AddDataParameter("inventarnr", riga("invnr").ToString)
-                iup.AddDataParameter("bezeichnung", riga("txt50").ToString)
-                iup.AddDataParameter("kostenstelle", riga("kostl").ToString)
-                iup.AddDataParameter("saport", riga("stort").ToString)
-                iup.AddDataParameter("raumnr", riga("raumn").ToString)
+                iup.AddDataParameter("Lieferant", row("Liefe").ToString)
+                iup.AddDataParameter("abmessung", row("typbz").ToString)
+                iup.AddDataParameter("inventarnr", row("invnr").ToString)
+                iup.AddDataParameter("bezeichnung", row("txt50").ToString)
+                iup.AddDataParameter("kostenstelle", row("kostl").ToString)
+                iup.AddDataParameter("saport", row("stort").ToString)
+                iup.AddDataParameter("raumnr", row("raumn").ToString)
                 ' Math.Round rounds midpoints to even by default, so 0.125 becomes 0.12. A row
                 ' without a value leaves wert_ansch empty.
-                If Not IsDBNull(riga("kansw01")) Then iup.AddDataParameter("wert_ansch", Math.Round(riga("kansw01"), 2))
-                iup.AddDataParameter("rkv_id", riga("rkvid").ToString)
-                iup.AddDataParameter("bemerkung", riga("bemerkungen").ToString)
+                If Not IsDBNull(row("kansw01")) Then iup.AddDataParameter("wert_ansch", Math.Round(row("kansw01"), 2))
+                iup.AddDataParameter("rkv_id", row("rkvid").ToString)
+                iup.AddDataParameter("bemerkung", row("bemerkungen").ToString)
 
-                iup.AddDataParameter("kuenstler", riga("herst").ToString)
-                iup.AddDataParameter("pnr", riga("ipa_pnr").ToString)
+                iup.AddDataParameter("kuenstler", row("herst").ToString)
+                iup.AddDataParameter("pnr", row("ipa_pnr").ToString)
                 iup.PerformInsert()
             Next
 
@@ -1049,23 +1049,22 @@ Partial Public Class KUMain
 
     Private Sub dgInv_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgInv.ColumnHeaderMouseClick
         If dgInv.Columns(e.ColumnIndex).Name = "colInventarnr" Then
-            Dim dtTabella As New DataTable
-            Dim Tabella As New DataView
+            Dim view As DataView
             ' The grid source is a DataView after filtering and a DataTable otherwise. Sorting
             ' always uses the padded inventarGefuellt column, and m_sort alternates between
             ' descending on the first click and ascending on the next.
             If dgInv.DataSource.GetType.ToString = "System.Data.DataView" Then
-                Tabella = dgInv.DataSource
+                view = dgInv.DataSource
             Else
-                Tabella = CType(dgInv.DataSource, DataTable).DefaultView
+                view = CType(dgInv.DataSource, DataTable).DefaultView
             End If
 
 
             If m_sort = "" Then
-                Tabella.Sort = "inventarGefuellt desc"
+                view.Sort = "inventarGefuellt desc"
                 m_sort = "desc"
             Else
-                Tabella.Sort = "inventarGefuellt asc"
+                view.Sort = "inventarGefuellt asc"
                 m_sort = ""
             End If
 

@@ -69,7 +69,7 @@ Public Class ucDetails
         m_bg.WorkerSupportsCancellation = True
 
         AddHandler Me.m_bg.DoWork, AddressOf DocumentOpenAsync
-        AddHandler m_bg.RunWorkerCompleted, AddressOf DocumentOpenCompted
+        AddHandler m_bg.RunWorkerCompleted, AddressOf DocumentOpenCompleted
         AddHandler m_bg.ProgressChanged, AddressOf DocumentReportProgress
 
         m_ds = ds
@@ -753,7 +753,7 @@ Public Class ucDetails
 
     Private Sub cmdNewImage_Click(sender As Object, e As EventArgs) Handles cmdNewImage.Click
         Try
-            'Kunstgegenstand hat keine Id, über den Inventarnr take ich mir die from for dokument key
+            'Kunstgegenstand hat keine Id, über die Inventarnr nehme ich mir den Dokumentenschlüssel
             'Hier muss die Kat ID 2075 verwendet werden, damit die Verlinkung geht
             'S_CATEGORY hat kein 'Anlage' in K_CATEGORYTBLID hinterlegt (4), T_KU_INVENTAR hat 2075
             Dim frmDoc As New BLL.LROOE.FDoc(m_ds, m_PlugInManager, 2075, 1, m_Row("inventarnr"), True)
@@ -901,7 +901,7 @@ Public Class ucDetails
         End Try
     End Sub
 
-    Private Sub DocumentOpenCompted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub DocumentOpenCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Try
 
             prgDoc.Visible = False
@@ -916,16 +916,16 @@ Public Class ucDetails
                 ElseIf TypeOf (e.Result) Is DocServerLib.DocJob Then
                     Dim docServerPath As String = DocServer.SettingDocServerPath
                     Dim docServerVerifyPath As String = DocServer.SettingDocServerVerifyPath
-                    Dim docjobic As DocJob = CType(e.Result, DocJob)
-                    If IO.File.Exists(IO.Path.Combine(docServerVerifyPath, docjobic.JobFileName)) Then
-                        Dim docidj As DocJob = DocServerLib.DocJob.FromXML(IO.Path.Combine(docServerVerifyPath, docjobic.JobFileName))
-                        If docidj.JobStatus <> "Ready" Then
+                    Dim job As DocJob = CType(e.Result, DocJob)
+                    If IO.File.Exists(IO.Path.Combine(docServerVerifyPath, job.JobFileName)) Then
+                        Dim verifiedJob As DocJob = DocServerLib.DocJob.FromXML(IO.Path.Combine(docServerVerifyPath, job.JobFileName))
+                        If verifiedJob.JobStatus <> "Ready" Then
                             lblNoImFound.Visible = True
                             Me.imgPreview1.Visible = False
                         Else
-                            Dim myPicture As String = IO.Path.Combine(docServerPath, docjobic.JobWorkingFileName)
+                            Dim myPicture As String = IO.Path.Combine(docServerPath, job.JobWorkingFileName)
                             Dim SettingTempFolder As String = IO.Path.Combine(ISH.Utilites.Info.MyDocuments, "RKV-View\Temp")
-                            Dim tempPicture As String = IO.Path.Combine(SettingTempFolder, docidj.OriginalFileName)
+                            Dim tempPicture As String = IO.Path.Combine(SettingTempFolder, verifiedJob.OriginalFileName)
                             imgPreview1.Image = Nothing
 
                             If IO.File.Exists(myPicture) Then

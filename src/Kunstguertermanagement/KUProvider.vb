@@ -145,7 +145,7 @@ Public Class KUProvider
             Dim lastRaum As String = ""
             Dim i As Integer = 1
 
-            Dim HistData As New Dictionary(Of String, ISH.PropertyValue)  ' Historiedaten Object Historie_pdatum
+            Dim RoomData As New Dictionary(Of String, ISH.PropertyValue)
 
 
             For Each r As DataRow In dt.Rows
@@ -155,9 +155,9 @@ Public Class KUProvider
                     ' flushes the previous room's properties and restarts numbering at 1. Unsorted
                     ' rows would split one room into several sends.
                     If lastRaum <> r("raum_id").ToString And lastRaum <> "" Then
-                        m_PManager.PublishInformation("GarlaRen.LROOEDataCollector", "KU", lastRaum, HistData)
+                        m_PManager.PublishInformation("GarlaRen.LROOEDataCollector", "KU", lastRaum, RoomData)
 
-                        HistData = New Dictionary(Of String, ISH.PropertyValue)  ' Historiedaten Object Historie_pdatum
+                        RoomData = New Dictionary(Of String, ISH.PropertyValue)
                         i = 1
                     End If
                     Dim d As New Dictionary(Of String, ISH.PropertyValue)
@@ -165,13 +165,13 @@ Public Class KUProvider
                     ' The counter makes keys unique per room. A room's second artwork gives
                     ' KUBezeichnung2, KUKuenstler2 and KUArt2, so Add never meets a duplicate key.
                     Dim p As ISH.PropertyValue = New ISH.PropertyValue("KUBezeichnung" & i, r("Bezeichnung"), "Bezeichnung_" & i, "Kunstgütermanagement", "", GetType(String).FullName)
-                    HistData.Add(p.Name, p)
+                    RoomData.Add(p.Name, p)
 
                     p = New ISH.PropertyValue("KUKuenstler" & i, r("Kuenstler"), "Künstler_" & i, "Kunstgütermanagement", "", GetType(String).FullName)
-                    HistData.Add(p.Name, p)
+                    RoomData.Add(p.Name, p)
 
                     p = New ISH.PropertyValue("KUArt" & i, r("art"), "Art_" & i, "Kunstgütermanagement", "", GetType(String).FullName)
-                    HistData.Add(p.Name, p)
+                    RoomData.Add(p.Name, p)
                     i += 1
 
 
@@ -181,7 +181,7 @@ Public Class KUProvider
             Next
             ' The last room has no following change to flush it, so it is sent after the loop;
             ' without any room there is nothing to send.
-            If lastRaum <> "" Then m_PManager.PublishInformation("GarlaRen.LROOEDataCollector", "KU", lastRaum, HistData)
+            If lastRaum <> "" Then m_PManager.PublishInformation("GarlaRen.LROOEDataCollector", "KU", lastRaum, RoomData)
 
 
         Catch ex As Exception
