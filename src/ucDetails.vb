@@ -756,7 +756,7 @@ Public Class ucDetails
             'Kunstgegenstand hat keine Id, über die Inventarnr nehme ich mir den Dokumentenschlüssel
             'Hier muss die Kat ID 2075 verwendet werden, damit die Verlinkung geht
             'S_CATEGORY hat kein 'Anlage' in K_CATEGORYTBLID hinterlegt (4), T_KU_INVENTAR hat 2075
-            Dim frmDoc As New BLL.LROOE.FDoc(m_ds, m_PlugInManager, 2075, 1, m_Row("inventarnr"), True)
+            Dim frmDoc As New BLL.LROOE.FDoc(m_ds, m_PlugInManager, KUMain.DOC_CAT, KUMain.Doc_WID, m_Row("inventarnr"), True)
             frmDoc.ShowAddLink = m_SecPol.AllowWrite
             frmDoc.ShowEntfernenColumn = m_SecPol.AllowWrite
             frmDoc.UseDatabaseForDocuments = True
@@ -970,7 +970,7 @@ Public Class ucDetails
         Try
             ' Sorted by docid so the previews keep the same order each time. On a failure the
             ' error is logged and the function returns an empty table.
-            Dim sqlDocId As String = String.Concat("select docid from t_doc_ext where categoryid=", 2075, " and wid=", 1, " and rkv_id='", Replace(inventarnr, "'", "''"), "' order by docid")
+            Dim sqlDocId As String = String.Concat("select docid from t_doc_ext where categoryid=", KUMain.DOC_CAT, " and wid=", KUMain.Doc_WID, " and rkv_id='", Replace(inventarnr, "'", "''"), "' order by docid")
             Dim dt As DataTable = ds.RunQuery(sqlDocId)
             Return dt
         Catch ex As Exception
@@ -994,7 +994,7 @@ Public Class ucDetails
 
     Private Sub lblDokumente_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblDokumente.LinkClicked
         Try
-            Dim frmDoc As New BLL.LROOE.FDoc(m_ds, m_PlugInManager, 2075, 10, m_Row("inventarnr"), True)
+            Dim frmDoc As New BLL.LROOE.FDoc(m_ds, m_PlugInManager, KUMain.DOC_CAT, KUMain.Doc_WID_Dokumente, m_Row("inventarnr"), True)
             frmDoc.ShowAddLink = m_SecPol.AllowWrite
             frmDoc.ShowEntfernenColumn = m_SecPol.AllowWrite
             frmDoc.UseDatabaseForDocuments = True
