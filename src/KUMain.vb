@@ -285,7 +285,7 @@ Partial Public Class KUMain
 
                 ' The rotation is converted from radians to degrees (r / 3.14 * 180) and applied
                 ' around the photo's top-left corner.
-                backup.RotateAt(CSng(docGraph.Rotation / 3.14 * 180), New PointF(position.X, position.Y))
+                backup.RotateAt(CSng(docGraph.Rotation / 3.14 * 180), position)
                 e.Graphics.Transform = backup
 
                 ' Five rectangles are drawn from the outermost inward, each 1 pixel smaller per
@@ -724,7 +724,7 @@ Partial Public Class KUMain
     End Sub
 
     Private Sub UpdateReportWindows()
-        Dim values() As String = ISH.BLL.Common.ObjectKeyProvider.GetFloorIds_FromROOMs_SQLIn.Split(CChar(","))
+        Dim values() As String = ISH.BLL.Common.ObjectKeyProvider.GetFloorIds_FromROOMs_SQLIn.Split(","c)
         Dim keys As String = ISH.BLL.Common.ObjectKeyProvider.GetRKVIds_FromCurrentSel_SQLIn("NETTOFLAECHE")
 
         For Each r As LROOE.FReports In m_ReportWindows.Values
@@ -768,7 +768,7 @@ Partial Public Class KUMain
             End If
         Next
         ' Drops the last comma, so "4,17," becomes "4,17".
-        id = id.TrimEnd(CChar(","))
+        id = id.TrimEnd(","c)
 
         Return id
     End Function

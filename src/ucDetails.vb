@@ -324,10 +324,9 @@ Public Class ucDetails
                             End If
                         End If
                     Next
-                    Dim L_Bemerkung = dr("Bemerkung").ToString
                     ' Remarks are HTML-encoded so markup in them is shown as text, not rendered by
                     ' the browser.
-                    m_Browser.DocumentText = System.Net.WebUtility.HtmlEncode(L_Bemerkung)
+                    m_Browser.DocumentText = System.Net.WebUtility.HtmlEncode(dr("Bemerkung").ToString)
 
                     ' Needs m_Row set first; the worker is handed m_Row("inventarnr").
                     OpenDocument()
@@ -372,8 +371,7 @@ Public Class ucDetails
             ' Every control in the Handles list has a Tag; ToString on a missing Tag would throw.
             If m_BoundControls.ContainsKey(ctrl.Tag.ToString.ToLower) Then
                 If Not m_Row Is Nothing AndAlso m_Row.Table.Columns.Contains(ctrl.Tag) Then
-                    Dim s As String = ctrl.Text
-                    Dim err As String = CheckData(s, m_Row.Table.Columns(ctrl.Tag))
+                    Dim err As String = CheckData(ctrl.Text, m_Row.Table.Columns(ctrl.Tag))
                     errPro.SetError(sender, err)
                     ' Cancelling keeps the focus in the field until the input passes.
                     e.Cancel = (err <> String.Empty)
@@ -503,7 +501,7 @@ Public Class ucDetails
                     ElseIf s = "Vergleichsobjekt" Then
                         m_Row(s) = cmbVerobj.SelectedValue
                     Else
-                        m_Row(s) = CType(sender, Control).Text
+                        m_Row(s) = c.Text
                     End If
 
                 End If
@@ -857,10 +855,6 @@ Public Class ucDetails
                         If (docid > 0) Then
                             Dim x As Bitmap = BLL.Documents.DocumentHelper.GetImageFromDatabaseDocument(m_ds, docid, "Bitmap")
 
-                            Dim pict As New PictureBox
-                            pict.Width = 100
-                            pict.Height = 80
-                            pict.Image = x
                             ' Only five preview boxes exist. count Mod 5 maps images 1 to 5 onto
                             ' boxes 1 to 5, and a sixth image wraps back to box 1. With seven
                             ' linked images, boxes 1 and 2 end up showing images 6 and 7.

@@ -160,7 +160,6 @@ Public Class KUProvider
                         RoomData = New Dictionary(Of String, ISH.PropertyValue)
                         i = 1
                     End If
-                    Dim d As New Dictionary(Of String, ISH.PropertyValue)
 
                     ' The counter makes keys unique per room. A room's second artwork gives
                     ' KUBezeichnung2, KUKuenstler2 and KUArt2, so Add never meets a duplicate key.
