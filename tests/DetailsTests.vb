@@ -1,6 +1,6 @@
 Imports GarlaRen
 
-''' <summary>Issue 3: the details pane shows, edits, creates and deletes an art item.</summary>
+''' <summary>The details pane shows, edits, creates and deletes an art item.</summary>
 Public Class DetailsTests
 
     <Fact>

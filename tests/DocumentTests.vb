@@ -1,7 +1,7 @@
 Imports ISH.BLL.LROOE
 Imports ISH.PlugInLib
 
-''' <summary>Issue 5: documents and images of an art item.</summary>
+''' <summary>Documents and images of an art item.</summary>
 Public Class DocumentTests
 
     ''' <summary>Answers FDoc: adds each file through its add button, then closes it.</summary>

@@ -15,7 +15,7 @@ Namespace Global.GarlaRen
     End Class
 End Namespace
 
-''' <summary>Issue 6: the drawing – photos of selected art items, rooms, and the room data provider.</summary>
+''' <summary>The drawing – photos of selected art items, rooms, and the room data provider.</summary>
 Public Class DrawingTests
 
     Private Shared Function Element(ByVal RKVId As String) As ISHGBase

@@ -1,4 +1,4 @@
-''' <summary>Issue 4: import of the SAP inventory into the art inventory.</summary>
+''' <summary>Import of the SAP inventory into the art inventory.</summary>
 Public Class ImportTests
 
     <Fact>

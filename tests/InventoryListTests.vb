@@ -1,7 +1,7 @@
 Imports ISH.BLL
 Imports ISH.PlugInLib
 
-''' <summary>Issue 2: the plug-in opens in the host stand-in and lists the art inventory.</summary>
+''' <summary>The plug-in opens in the host stand-in and lists the art inventory.</summary>
 Public Class InventoryListTests
 
     <Fact>

@@ -3,7 +3,7 @@ Imports ISH.BLL.LROOE
 Imports ISH.PlugInLib
 Imports ISH.XMLStructure.XMLDocument
 
-''' <summary>Issue 7: reports on the ticked art items.</summary>
+''' <summary>Reports on the ticked art items.</summary>
 Public Class ReportTests
 
     Private Shared Sub ClickReports(ByVal Ku As GarlaRen.KUMain)
