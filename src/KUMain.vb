@@ -602,6 +602,7 @@ Partial Public Class KUMain
 
         For Each r As DataGridViewRow In dgInv.Rows
             Dim drv As DataRowView = CType(r.DataBoundItem, DataRowView)
+            Dim pending As Boolean = drv.Row.HasVersion(DataRowVersion.Proposed)
             'Auf False setzen
             If Selected = 0 Then
                 drv("SELECTED") = False
@@ -613,9 +614,10 @@ Partial Public Class KUMain
                 drv("SELECTED") = Not drv("SELECTED")
             End If
             ' Accepting each changed row keeps the selection flags from counting as edits and
-            ' leaves rows cut by mnuFirstLine or mnuLastLine restorable. A row with an edit still
-            ' pending in ucDetails is left as it is, so that the edit is not taken as saved.
-            If Not drv.Row.HasVersion(DataRowVersion.Proposed) Then drv.Row.AcceptChanges()
+            ' leaves rows cut by mnuFirstLine or mnuLastLine restorable. A row with an edit pending
+            ' in ucDetails before the flag changed is left as it is, so that the edit is not taken
+            ' as saved; an edit that the grid began is ended and accepted with the flag.
+            If Not pending Then drv.Row.AcceptChanges()
         Next
         SelectedKunst.Clear()
         For Each d As DataRow In m_Inventar.Select("SELECTED = True")
@@ -895,11 +897,12 @@ Partial Public Class KUMain
         If e.ColumnIndex = colSelected.Index AndAlso e.RowIndex >= 0 Then
 
             ' The toggle writes into the bound SELECTED column. Accepting the row right after keeps
-            ' the tick out of the pending changes, unless an edit in ucDetails is still pending.
-            dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Not (dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
-
+            ' the tick out of the pending changes, unless an edit in ucDetails was pending before
+            ' the tick; an edit that the grid began for the tick is ended and accepted with it.
             Dim DRV As DataRowView = CType(dgInv.Rows(e.RowIndex).DataBoundItem, DataRowView)
-            If Not DRV.Row.HasVersion(DataRowVersion.Proposed) Then DRV.Row.AcceptChanges()
+            Dim pending As Boolean = DRV.Row.HasVersion(DataRowVersion.Proposed)
+            dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Not (dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+            If Not pending Then DRV.Row.AcceptChanges()
 
             If dgInv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = True Then
                 ' SelectedKunst is shared by all instances and is cleared in the constructor.

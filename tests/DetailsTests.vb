@@ -147,6 +147,7 @@ Public Class DetailsTests
     Public Sub Delete_removes_the_selected_item_and_delete_ticked_every_ticked_one()
         OnUi(Sub()
                  Dim ku = Open()
+                 Details(ku)
                  SelectItem(ku, "103")
                  Answering(Sub() ku.mnuDelete.PerformClick())
                  Assert.Equal(0L, Sql("select count(*) from t_ku_inventar where inventarnr = '103'"))
@@ -159,6 +160,27 @@ Public Class DetailsTests
                  Assert.DoesNotContain(seen, Function(t) t.StartsWith("Speichern..."))
                  Assert.Equal({kept}, Column(Of String)(ku.dgInv, "inventarnr"))
                  Assert.Equal(1L, Sql("select count(*) from t_ku_inventar"))
+
+                 ' A reload, and a filter after a delete that emptied the list, leave the grid in an
+                 ' edit of its current item. Ticks by menu and by click then are no edits either.
+                 Sql("insert into t_ku_inventar (inventarnr, bezeichnung, kuenstler) values ('1', 'Blau', 'Anna'), ('2', 'Rot', 'Anna')")
+                 ku.cmdRefresh.PerformClick()
+                 seen = Answering(Sub()
+                                      ku.mnuDeselectAll.PerformClick()
+                                      ku.DataGridFilterBox1.Text = kept
+                                      Pump(600)
+                                      ku.mnuDelete.PerformClick()
+                                      ku.DataGridFilterBox1.Text = "Anna"
+                                      Pump(600)
+                                      Assert.Equal({"1", "2"}, Column(Of String)(ku.dgInv, "inventarnr"))
+                                      ClickCell(ku.dgInv, ku.colSelected.Index, 0)
+                                      ClickCell(ku.dgInv, ku.colSelected.Index, 1)
+                                      ku.cmnuDelAll.PerformClick()
+                                  End Sub)
+                 Assert.Contains(seen, Function(t) t.Contains("erfolgreich gelöscht"))
+                 Assert.DoesNotContain(seen, Function(t) t.StartsWith("Speichern..."))
+                 Assert.Empty(Column(Of String)(ku.dgInv, "inventarnr"))
+                 Assert.Equal(0L, Sql("select count(*) from t_ku_inventar"))
              End Sub)
     End Sub
 

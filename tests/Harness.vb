@@ -76,14 +76,16 @@ Public Module Harness
         Ctrl.GetType.GetMethod(Method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Ctrl, {e})
     End Sub
 
+    ''' <summary>Clicks the middle of the grid's cell through its window messages, as a user does.</summary>
     Public Sub ClickCell(ByVal Grid As DataGridView, ByVal Column As Integer, ByVal Row As Integer)
-        Raise(Grid, "OnCellClick", New DataGridViewCellEventArgs(Column, Row))
+        Dim r As Rectangle = Grid.GetCellDisplayRectangle(Column, Row, False)
+        MouseClick(Grid, r.X + r.Width \ 2, r.Y + r.Height \ 2)
     End Sub
 
-    ''' <summary>Clicks the control with the left mouse button through its window messages, as a user does.</summary>
-    Public Sub MouseClick(ByVal Ctrl As Control)
+    ''' <summary>Clicks the control at X, Y with the left mouse button through its window messages, as a user does.</summary>
+    Public Sub MouseClick(ByVal Ctrl As Control, Optional ByVal X As Integer = 5, Optional ByVal Y As Integer = 5)
         For Each msg As Integer In {&H201, &H202}
-            Raise(Ctrl, "WndProc", Message.Create(Ctrl.Handle, msg, New IntPtr(1), New IntPtr(5 << 16 Or 5)))
+            Raise(Ctrl, "WndProc", Message.Create(Ctrl.Handle, msg, New IntPtr(1), New IntPtr(Y << 16 Or X)))
         Next
     End Sub
 
